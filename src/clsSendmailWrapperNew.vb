@@ -13,7 +13,7 @@ Friend Class clsSendmailWrapperNew
     Public Event Progress(ByVal StatusMsg As String)
     Public Event Failed(ByVal FailString As String)
     Public Event SendingFinished(ByVal TotalSent As Integer)
-    Public Event UpdateCache(ByVal OldMessageFilename As String, ByVal NewMessageFilename As String)
+    Public Event UpdateCache(ByVal OldMessageFilename As String, ByVal NewMessageFilename As String, ByRef cMessage As clsMessage)
 
     Dim Connected As Boolean
     Dim SendingMail As Boolean
@@ -181,7 +181,7 @@ Friend Class clsSendmailWrapperNew
             RaiseEvent Progress("Sent " & cMessage.Subject & " to " & cMessage.To_Email)
 
             ' Raised after the move, with the old outbox path and the new sent items path.
-            RaiseEvent UpdateCache(Filename, cMessage.Filename)
+            RaiseEvent UpdateCache(Filename, cMessage.Filename, cMessage)
         Catch ex As Exception
             clsShared.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try

@@ -580,7 +580,7 @@ ErrHandler:
                     Case Windows.Forms.Keys.D0 To Windows.Forms.Keys.D9
 
                         If eventArgs.KeyCode = Windows.Forms.Keys.D0 Then
-                            sShortcut = SJVars.clsShared.cSettings.sGet("Shortcut_0", "Shortcut 0")
+                            sShortcut = SJVars.clsShared.cSettings.sGet("Shortcut_10", "Shortcut 0")
                         Else
                             ' Keys.D1 to Keys.D9 are 49 to 57, so subtracting 48 gives the digit.
                             ' For example, Alt+3 reads setting "Shortcut_3", and inserts "Shortcut

@@ -397,13 +397,13 @@ PROC_ERR:
     End Sub
 
 
-    Private Sub cmbField_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmbField_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbField.TextChanged
         If IsInitializing Then Exit Sub
         If SuppressChange Then Exit Sub
         Me.Dirty = True
     End Sub
 
-    Private Sub cmbField_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub cmbField_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmbField.SelectedIndexChanged
         If IsInitializing Then Exit Sub
         If SuppressChange Then Exit Sub
         Me.Dirty = True

@@ -17,15 +17,13 @@ Friend Class frmImportMail
     Private Const Modulename As String = "frmImportMail"
 
     ''' <summary>
-    ''' Set by Exit or by the user closing the window; nothing in this form sets it back to False.
+    ''' True until an import has run; leaving the form by Exit or by closing the window keeps it.
     ''' </summary>
-    Public Cancelled As Boolean
+    Public Cancelled As Boolean = True
 
     Private Sub cmdExit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdExit.Click
 
         On Error GoTo ErrLabel
-
-        Cancelled = True
 
         Me.Hide()
 
@@ -51,6 +49,7 @@ ErrLabel:
         Dim vMessage As SJMail.clsMessage
 
         vCol = New Collection
+        Cancelled = False
 
         ' The destination folder is created before any copy is attempted.
         clsShared.cFile.MkMissingDir(IO.Path.Combine(ROOTMESSAGEFOLDER, "Imported"))
@@ -134,12 +133,6 @@ ErrLabel:
 
         Dim Cancel As Boolean = eventArgs.Cancel
         Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-
-        'Intercept Close event
-
-        If UnloadMode = System.Windows.Forms.CloseReason.UserClosing Then
-            Me.Cancelled = True
-        End If
 
         ' Cancel is passed back unchanged, so closing is never blocked here.
         eventArgs.Cancel = Cancel

@@ -834,7 +834,18 @@ Partial Class frmMailer
         '
         'ImageList1
         '
-        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.Images.Add("fail", My.Resources.Resources.yMail_Junk16)
+        Me.ImageList1.Images.Add("pass", My.Resources.Resources.yMail_OK_Menu)
+        Me.ImageList1.Images.Add("block", My.Resources.Resources.yMail_Block16)
+        Me.ImageList1.Images.Add("ignore", My.Resources.Resources.yMail_Ignore)
+        Me.ImageList1.Images.Add("suspect", My.Resources.Resources.yMail_Suspect)
+        Me.ImageList1.Images.Add("yMail_List_Unread.png", My.Resources.Resources.yMail_List_Unread)
+        Me.ImageList1.Images.Add("yMail_List_Hi.png", My.Resources.Resources.yMail_List_Hi)
+        Me.ImageList1.Images.Add("yMail_List_HiReplied.png", My.Resources.Resources.yMail_List_HiReplied)
+        Me.ImageList1.Images.Add("yMail_List_HiRepliedUnread.png", My.Resources.Resources.yMail_List_HiRepliedUnread)
+        Me.ImageList1.Images.Add("yMail_List_HiUnread.png", My.Resources.Resources.yMail_List_HiUnread)
+        Me.ImageList1.Images.Add("yMail_List_Replied.png", My.Resources.Resources.yMail_List_Replied)
+        Me.ImageList1.Images.Add("yMail_List_UnreadReplied.png", My.Resources.Resources.yMail_List_Unread)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "fail")
         Me.ImageList1.Images.SetKeyName(1, "pass")

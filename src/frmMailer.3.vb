@@ -103,7 +103,7 @@ ErrHandler:
         DLAndReadSelectedMsg()
     End Sub
 
-    Private Sub frmMailer_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmMailer_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' None of these shortcuts run unless a message has focus.
         If ListView1.FocusedItem Is Nothing Then Exit Sub
         If eventArgs.Control = True Then
@@ -132,7 +132,7 @@ ErrHandler:
         End If
     End Sub
 
-    Private Sub frmMailer_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs)
+    Private Sub frmMailer_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
         ' After hiding the form this does not exit, so the checks below still run on the same key
         ' event.
         If My.Computer.Keyboard.CtrlKeyDown And eventArgs.KeyCode = System.Windows.Forms.Keys.Space Then
@@ -249,7 +249,7 @@ ErrHandler:
 
     End Sub
 
-    Private Sub frmMailer_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmMailer_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         On Error GoTo ErrHandler
 
         cLog.AddAction("Loading Mailer Form", "", "")
@@ -281,6 +281,7 @@ ErrHandler:
 
         lvwEventSorter = New clsListViewSort
         ListEvents.ListViewItemSorter = lvwEventSorter
+        cMime = New clsMime
 
 
         cLog.AddAction("Setting Window state", "", "")
@@ -367,7 +368,7 @@ ErrHandler:
         Resume Next
     End Sub
 
-    Private Sub frmMailer_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmMailer_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If SpeechAvailable() Then
             cSpeech.StopSpeaking()
         End If
@@ -381,7 +382,7 @@ ErrHandler:
 
     End Sub
 
-    Private Sub frmMailer_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmMailer_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Loaded = False
     End Sub
 

@@ -9,7 +9,7 @@ Partial Friend Class frmMain
 
     Public WithEvents txtHeaders As System.Windows.Forms.TextBox
 
-    Private WithEvents fSendmail As SJMail.clsSendmailWrapperNew
+    Private WithEvents fSendmail As clsSendmailWrapperNew
     Private WithEvents fMailer As frmMailer
 
     Private WithEvents RMP As RMP3lib.RMPLibrary.clsComponent

@@ -164,7 +164,7 @@ PROC_ERR:
         Resume Next
     End Sub
 
-    Private Sub RMP_SaveSettings()
+    Private Sub RMP_SaveSettings() Handles RMP.SaveSettings
         cSettings.SaveSettings(Path.Combine(SETTINGSFOLDER, "yMail.ini"))
     End Sub
 
@@ -260,9 +260,8 @@ PROC_ERR:
             cMessage.Subject = Subject
             cMessage.MessageBody = Message
             cMessage.FromAccountID = AccountID
-            ' A True result from SpoolMessage is treated as failure. Only a False result leads to
-            ' the upload below.
-            If fSendmail.SpoolMessage(cMessage, Account, SenderName) Then
+            ' SpoolMessage returns True on success; only then is the spool uploaded below.
+            If Not fSendmail.SpoolMessage(cMessage, Account, SenderName) Then
                 MsgBox("Failed to spool message. Path configuration error?")
             Else
                 Send = True
@@ -704,7 +703,7 @@ PROC_ERR:
         DownloadMail(False)
     End Sub
 
-    Private Sub fMailer_UpDownWithClearFrom(ByVal AccountID As Integer)
+    Private Sub fMailer_UpDownWithClearFrom(ByVal AccountID As Integer) Handles fMailer.UpDownWithClearFrom
         DownloadFromAccount(True, AccountID)
         UploadMail()
     End Sub

@@ -176,7 +176,11 @@ cmdFileClose_Error:
         Resume Next
     End Sub
 
-    Private Sub fSendmail_UpdateCache(ByVal OldFilename As String, ByVal NewFilename As String, ByRef cMessage As clsMessage)
+    Private Sub fSendmail_UpdateCache(ByVal OldFilename As String, ByVal NewFilename As String, ByRef cMessage As clsMessage) Handles fSendmail.UpdateCache
+        If Me.InvokeRequired Then
+            Me.Invoke(New UpdateCacheHandler(AddressOf fSendmail_UpdateCache), New Object() {OldFilename, NewFilename, cMessage})
+            Exit Sub
+        End If
         If fMailerLoaded() Then
             fMailer.AddNewMessage(NewFilename, SENTITEMSFOLDER, cMessage)
             fMailer.RemoveMsgFromCache(OUTBOXFOLDER, OldFilename)

@@ -193,7 +193,7 @@ ErrHandler:
 
     ' * Tools
 
-    Public Sub mnuSilent_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Public Sub mnuSilent_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles ctxSilent.Click
         On Error GoTo ErrHandler
         ' The stored AUDIO value and the Silent menu tick are always opposite.
         MakeNoise = Not MakeNoise

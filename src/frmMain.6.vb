@@ -742,7 +742,7 @@ ErrHandler:
         SJVars.clsShared.cWWW.WebSiteVisit(Me.Handle.ToInt32, "http://www.mailsoft.example/WhyFree.html")
     End Sub
 
-    Private Sub tsbRMP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRMP.Click
+    Private Sub tsbRMP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbRMP.Click, tsmReminders.Click
         ShowRMP()
     End Sub
 

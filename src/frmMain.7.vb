@@ -532,6 +532,7 @@ ErrorHandler:
     Public Delegate Sub NotifyFinishedGettingMailHandler(ByVal strStatus As String)
     Public Delegate Sub ReplaceServerStatusHandler(ByVal ServerString As String, ByVal StatusString As String)
     Public Delegate Sub StopIconFlashHandler()
+    Public Delegate Sub UpdateCacheHandler(ByVal OldFilename As String, ByVal NewFilename As String, ByRef cMessage As clsMessage)
 #End Region
 
 #Region "MainForm"

@@ -414,7 +414,11 @@ Partial Class frmMain
         '
         'ImageList1
         '
-        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.Images.Add("fail", My.Resources.Resources.yMail_Junk16)
+        Me.ImageList1.Images.Add("pass", My.Resources.Resources.yMail_OK_Menu)
+        Me.ImageList1.Images.Add("block", My.Resources.Resources.yMail_Block16)
+        Me.ImageList1.Images.Add("ignore", My.Resources.Resources.yMail_Ignore)
+        Me.ImageList1.Images.Add("suspect", My.Resources.Resources.yMail_Suspect)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
         Me.ImageList1.Images.SetKeyName(0, "fail")
         Me.ImageList1.Images.SetKeyName(1, "pass")

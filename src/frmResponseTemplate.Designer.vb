@@ -124,7 +124,8 @@ Partial Class frmResponseTemplate
         '
         'ImageList1
         '
-        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.Images.Add("folder", My.Resources.Resources.folder)
+        Me.ImageList1.Images.Add("file", My.Resources.Resources.yMail_Envelope)
         Me.ImageList1.TransparentColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.ImageList1.Images.SetKeyName(0, "folder")
         Me.ImageList1.Images.SetKeyName(1, "file")

@@ -626,7 +626,7 @@ ErrHandler:
 #End Region
 
 #Region "Layout"
-    Private Sub AddToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddToolStripMenuItem.Click
+    Private Sub AddToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AddToolStripMenuItem.Click, ClickToAddNewAccounToolStripMenuItem.Click
         'new account
         Dim Account As New clsAccount
         Dim ID As String

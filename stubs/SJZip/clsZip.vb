@@ -1,0 +1,39 @@
+' Stand-in for the outside library SJZip (clsZip): makes a new zip archive from a list of files,
+' through SharpZipLib.
+Imports ICSharpCode.SharpZipLib.Zip
+
+Namespace SJZip
+
+    Public Class clsZip
+
+        Public Property ZipFilename As String = ""
+        Private Files As New List(Of String)
+
+        Public Sub AddSingleFile(ByVal Filename As String)
+            Files.Add(Filename)
+        End Sub
+
+        ''' <summary>Writes every added file (by its bare name) into ZipFilename. Returns 0 on success.</summary>
+        Public Function MakeZipFile() As Integer
+            Try
+                Using ZipOut As New ZipOutputStream(IO.File.Create(ZipFilename))
+                    For Each Filename As String In Files
+                        Dim Entry As New ZipEntry(IO.Path.GetFileName(Filename))
+                        Entry.DateTime = IO.File.GetLastWriteTime(Filename)
+                        ZipOut.PutNextEntry(Entry)
+                        Using Source As IO.FileStream = IO.File.OpenRead(Filename)
+                            Source.CopyTo(ZipOut)
+                        End Using
+                        ZipOut.CloseEntry()
+                    Next
+                End Using
+                Return 0
+            Catch ex As Exception
+                SJVars.clsShared.cLog.AddAction("SJZip.clsZip: cannot make " & ZipFilename & ": " & ex.Message, Reflection.MethodBase.GetCurrentMethod())
+                Return 1
+            End Try
+        End Function
+
+    End Class
+
+End Namespace
