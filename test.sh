@@ -6,6 +6,7 @@ NUGET="${NUGET_PACKAGES:-$HOME/.nuget/packages}"
 dotnet build tests/yMail2.Tests.vbproj -nologo -v q || exit 1
 RUN="$PWD/.testrun"
 rm -rf "$RUN"; mkdir -p "$RUN/config" "$RUN/home"
+export POP3_PORT=${POP3_PORT:-11110} SMTP_PORT=${SMTP_PORT:-12525}
 bash tests/mailservers.sh start "$RUN/mail" || exit 1
 trap 'bash tests/mailservers.sh stop "$RUN/mail"' EXIT
 export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" XDG_CONFIG_HOME="$RUN/config" HOME="$RUN/home" YMAIL_MAILDIR="$RUN/mail"

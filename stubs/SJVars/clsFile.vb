@@ -285,7 +285,7 @@ Namespace SJVars
         End Function
 
         Private Shared Function BestEncoding(ByVal Text As String) As Encoding
-            For Each c As Char In Text
+            For Each c As Char In If(Text, "")
                 If AscW(c) > 255 Then Return Utf8
             Next
             Return Latin1

@@ -31,10 +31,12 @@ Namespace Spacejock
             End Try
         End Sub
 
+        ''' <summary>Writes the settings to the file; with no settings held, no file is made.</summary>
         Public Sub SaveSettings(ByVal Filename As String)
             Try
                 Dim sb As New Text.StringBuilder
                 SyncLock Values
+                    If Values.Count = 0 AndAlso Not File.Exists(SJVars.clsFile.Resolve(Filename)) Then Exit Sub
                     Dim Keys As New List(Of String)(Values.Keys)
                     Keys.Sort(StringComparer.OrdinalIgnoreCase)
                     For Each Key As String In Keys
