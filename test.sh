@@ -1,17 +1,26 @@
 #!/usr/bin/env bash
 # Builds src, stubs and tests, starts the local POP3 and SMTP servers and runs every test under Mono.
+# Extra arguments go to the xunit runner (e.g. ./test.sh -class StartTests). Set YMAIL_ARTIFACTS to
+# build elsewhere than the projects' bin folders, and POP3_PORT/SMTP_PORT/YMAIL_TESTRUN to run two at once.
 set -uo pipefail
 cd "$(dirname "$0")"
 NUGET="${NUGET_PACKAGES:-$HOME/.nuget/packages}"
-dotnet build tests/yMail2.Tests.vbproj -nologo -v q || exit 1
-RUN="$PWD/.testrun"
+if [ -n "${YMAIL_ARTIFACTS:-}" ]; then
+    dotnet build tests/yMail2.Tests.vbproj -nologo -v q --artifacts-path "$YMAIL_ARTIFACTS" || exit 1
+    DLL="$YMAIL_ARTIFACTS/bin/yMail2.Tests/debug/yMail2.Tests.dll"
+else
+    dotnet build tests/yMail2.Tests.vbproj -nologo -v q || exit 1
+    DLL=tests/bin/Debug/net48/yMail2.Tests.dll
+fi
+RUN="${YMAIL_TESTRUN:-$PWD/.testrun}"
 rm -rf "$RUN"; mkdir -p "$RUN/config" "$RUN/home"
 export POP3_PORT=${POP3_PORT:-11110} SMTP_PORT=${SMTP_PORT:-12525}
 bash tests/mailservers.sh start "$RUN/mail" || exit 1
 trap 'bash tests/mailservers.sh stop "$RUN/mail"' EXIT
+export YMAIL_XUNIT_CONSOLE="$NUGET/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" XDG_CONFIG_HOME="$RUN/config" HOME="$RUN/home" YMAIL_MAILDIR="$RUN/mail"
 xvfb-run -a mono "$NUGET/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
-    tests/bin/Debug/net48/yMail2.Tests.dll -parallel none -xml "$RUN/results.xml"
+    "$DLL" -parallel none -xml "$RUN/results.xml" "$@"
 rc=$?
 python3 - "$RUN/results.xml" <<'PY'
 import sys, xml.etree.ElementTree as ET

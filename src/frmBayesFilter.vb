@@ -336,7 +336,7 @@ ErrHandler:
         ' but still consider getting rid of auto-responders
 
         If Spamminess >= SaveToSpamFolderScore Then
-            If Contacts.ContactExists((SJMail.modMailSubs.ExtractName(cMessage.From)), SJMail.modMailSubs.ExtractEmail(cMessage.Sender)) Then
+            If Contacts.ContactExists((SJMail.modMailSubs.ExtractName(cMessage.From)), SJMail.modMailSubs.ExtractEmail(cMessage.From)) Then
                 Spamminess = Spamminess - 0.5
             ElseIf Contacts.ContactExists((SJMail.modMailSubs.ExtractName(cMessage.Sender)), SJMail.modMailSubs.ExtractEmail(cMessage.Sender)) Then
                 Spamminess = Spamminess - 0.5

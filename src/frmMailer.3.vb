@@ -464,7 +464,7 @@ ErrHandler:
                         sFileOnly = Replace(cFile.FileOnly(NewFilename), ".eml", "")
                         NewFilename = IO.Path.Combine(cFile.PathOnly(NewFilename), sFileOnly & "_" & filecounter & "." & cFile.ExtOnly(NewFilename))
                     End While
-                    Rename(sDeleteFile, NewFilename)
+                    cFile.MoveFile(sDeleteFile, NewFilename)
                     'mark the original as read in the source folder
                     oMessage = ReadMessageHeader(NewFilename)
                     If Not oMessage.Read Then

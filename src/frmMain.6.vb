@@ -12,6 +12,7 @@ Partial Friend Class frmMain
     Private Sub StartProgram()
 
         Dim pLocateSettings As clsFindSettingsFolder = New clsFindSettingsFolder(SJVars.clsShared.cLog)
+        AddHandler Application.Idle, AddressOf EnableFormsAfterDialog
 
 
         ' The settings folder must be known before the single-instance check, because a second
@@ -235,7 +236,8 @@ Partial Friend Class frmMain
         If SJVars.clsShared.cSettings.sGet("STARTMIN", False) = True Then
 
             SJVars.clsShared.cLog.AddAction("Hiding main form", "", "")
-            Me.Hide()
+            ' The form is made visible after Load returns, so it hides itself once shown.
+            AddHandler Shown, Sub() Me.Hide()
         End If
 
         SJVars.clsShared.cLog.AddAction("yMail startup complete, ready for some action.", "", "")
@@ -245,7 +247,7 @@ Partial Friend Class frmMain
         SJVars.clsShared.cSettings.ReadColumnSettings("MAIN_COL", ListServerMail)
 
         If SJVars.clsShared.cSettings.sGet("ShowScannerFirst", True) = False Then
-            SwitchToMailer()
+            AddHandler Shown, Sub() SwitchToMailer()
         End If
 
         ' Both default to True when the settings do not contain them.

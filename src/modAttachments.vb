@@ -199,18 +199,20 @@ L0:
         cFile.EraseFile(Filename)
         NoAtt = FreeFile()
         FileOpen(NoAtt, Filename, OpenMode.Binary) ' open binary mode to prevent any translations
+        ' The decoded text holds one byte per character. FilePut of a String passes it through the
+        ' ANSI code page, which turns bytes &H80-&H9F into "?" under Mono, so the bytes are put.
         Select Case Encoding
             Case "7bit"
-                FilePut(NoAtt, Content)
+                FilePut(NoAtt, ByteChars.GetBytes(Content))
 
             Case "quoted-printable"
-                FilePut(NoAtt, QuotedPrintableDecode(Content))
+                FilePut(NoAtt, ByteChars.GetBytes(QuotedPrintableDecode(Content)))
 
             Case "base64"
-                FilePut(NoAtt, cHtml.DecodeMime64String(Content))
+                FilePut(NoAtt, ByteChars.GetBytes(cHtml.DecodeMime64String(Content)))
 
             Case Else
-                FilePut(NoAtt, Content)
+                FilePut(NoAtt, ByteChars.GetBytes(Content))
         End Select
         FileClose(NoAtt)
         Exit Sub

@@ -132,14 +132,15 @@ Namespace Global.SJMail.Pop3SSL
 
                     Dim Text As New StringBuilder
                     Dim Line As String = ReadLine()
-                    Dim NextReport As Integer = 65536
+                    ' A large message reports its progress every megabyte.
+                    Dim NextReport As Integer = 1048576
                     Do Until Line = "."
                         ' Dot-unstuffing: a line the server sent as "..x" is ".x".
                         If Line.StartsWith(".") Then Line = Line.Substring(1)
                         Text.Append(Line).Append(vbCrLf)
                         If Text.Length >= NextReport Then
-                            RaiseEvent Progress("Received bytes", Text.Length)
-                            NextReport += 65536
+                            RaiseEvent Progress("Receiving message " & Index & ", bytes", Text.Length)
+                            NextReport += 1048576
                         End If
                         Line = ReadLine()
                     Loop

@@ -14,6 +14,7 @@ Namespace Global.SJMail
         Public Function ExtractEmail(ByVal Text As String) As String
             Try
                 If String.IsNullOrEmpty(Text) Then Return ""
+                Text = FirstAddressOfList(Text)
                 Dim Open As Integer = Text.IndexOf("<"c)
                 While Open >= 0
                     Dim Close As Integer = Text.IndexOf(">"c, Open + 1)
@@ -34,12 +35,38 @@ Namespace Global.SJMail
         End Function
 
         ''' <summary>
+        ''' The first entry of a list split at "," or ";" outside quotes and angle brackets (a quoted
+        ''' name may hold a comma); the whole text when no entry holds an address.
+        ''' </summary>
+        Private Function FirstAddressOfList(ByVal Text As String) As String
+            Dim InQuotes As Boolean = False
+            Dim InAngle As Boolean = False
+            Dim Start As Integer = 0
+            For i As Integer = 0 To Text.Length
+                Dim C As Char = If(i < Text.Length, Text(i), ","c)
+                If C = """"c Then
+                    InQuotes = Not InQuotes
+                ElseIf C = "<"c AndAlso Not InQuotes Then
+                    InAngle = True
+                ElseIf C = ">"c AndAlso Not InQuotes Then
+                    InAngle = False
+                ElseIf (C = ","c OrElse C = ";"c) AndAlso Not InQuotes AndAlso Not InAngle Then
+                    Dim Entry As String = Text.Substring(Start, i - Start)
+                    If Entry.IndexOf("@"c) >= 0 Then Return Entry
+                    Start = i + 1
+                End If
+            Next
+            Return Text
+        End Function
+
+        ''' <summary>
         ''' The display name of an address, without quotes; "" when there is none. Only spaces are
         ''' trimmed, so a leading TAB stays (the filters look for it).
         ''' </summary>
         Public Function ExtractName(ByVal Text As String) As String
             Try
                 If String.IsNullOrEmpty(Text) Then Return ""
+                Text = FirstAddressOfList(Text)
                 Dim Name As String
                 Dim Open As Integer = Text.IndexOf("<"c)
                 If Open >= 0 Then

@@ -217,8 +217,9 @@ Namespace SJVars
 
         Public Sub FillFiles(ByVal Folder As String, ByVal Pattern As String, ByRef Col As Collection)
             If Col Is Nothing Then Col = New Collection
+            ' Keyed by name, so callers can look a file up (clsCache: Contains/Remove by name).
             For Each Name As String In NamesIn(Folder, Pattern, False)
-                Col.Add(Name)
+                If Col.Contains(Name) Then Col.Add(Name) Else Col.Add(Name, Name)
             Next
         End Sub
 
@@ -329,9 +330,10 @@ Namespace SJVars
             Return WriteText(Filename, Text & vbCrLf, If(Unicode, Utf8, BestEncoding(Text)), True)
         End Function
 
-        ' UTF-8 without a byte-order mark.
+        ' "Unicode" as Windows names it: UTF-16 with its byte-order mark, so a reader tells it from
+        ' one-byte text (the spool writes 8-bit mail this way and ReadFullMessage reads it back).
         Public Function WriteUnicodeForced(ByVal Filename As String, ByVal Text As String) As Boolean
-            Return WriteText(Filename, Text, Utf8, False)
+            Return WriteText(Filename, Text, Encoding.Unicode, False)
         End Function
 
         ' One byte per character.
@@ -339,10 +341,11 @@ Namespace SJVars
             Return WriteText(Filename, Text, Latin1, False)
         End Function
 
-        ' A UTF-8 writer that replaces the file; Nothing if it cannot be opened.
+        ' A UTF-8 writer that replaces the file, ending lines with CRLF as on Windows (the program's
+        ' readers split lines on CR); Nothing if it cannot be opened.
         Public Function OpenOutputStream(ByVal Filename As String) As StreamWriter
             Try
-                Return New StreamWriter(Resolve(Filename), False, Utf8)
+                Return New StreamWriter(Resolve(Filename), False, Utf8) With {.NewLine = vbCrLf}
             Catch ex As Exception
                 LogError(ex, Reflection.MethodBase.GetCurrentMethod)
                 Return Nothing
