@@ -17,10 +17,10 @@ rm -rf "$RUN"; mkdir -p "$RUN/config" "$RUN/home"
 export POP3_PORT=${POP3_PORT:-11110} SMTP_PORT=${SMTP_PORT:-12525}
 bash tests/mailservers.sh start "$RUN/mail" || exit 1
 trap 'bash tests/mailservers.sh stop "$RUN/mail"' EXIT
-export YMAIL_XUNIT_CONSOLE="$NUGET/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
+export YMAIL_XUNIT_CONSOLE="$NUGET/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" YMAIL_REPO="$PWD"
 export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" XDG_CONFIG_HOME="$RUN/config" HOME="$RUN/home" YMAIL_MAILDIR="$RUN/mail"
 xvfb-run -a mono "$NUGET/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
-    "$DLL" -parallel none -xml "$RUN/results.xml" "$@"
+    "$DLL" -parallel none -noappdomain -xml "$RUN/results.xml" "$@"
 rc=$?
 python3 - "$RUN/results.xml" <<'PY'
 import sys, xml.etree.ElementTree as ET

@@ -162,6 +162,9 @@ Public Class clsGetMailNew
 
     Private Sub BGW_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BGW.DoWork
         Dim Message As SJMail.clsMessage, i As Integer
+        ' A handler of FinishedGettingSpecificMessage may start the next transfer, which replaces
+        ' cPop3, so this worker closes its own connection.
+        Dim ThisPop3 As SJMail.Pop3SSL.clsPOP3WithSSL = cPop3
 
         Try
             If cPop3.OpenInbox Then
@@ -220,7 +223,7 @@ Public Class clsGetMailNew
         Finally
             ' This runs even after an error or a failed OpenInbox. Finished is then reported with
             ' a count of 0, because BeginTransfer reset it.
-            cPop3.CloseConnection()
+            ThisPop3.CloseConnection()
             RaiseEvent Finished(cPop3Account.TitleAndUser, TotalMsgCount)
         End Try
     End Sub

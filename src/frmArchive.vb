@@ -356,7 +356,8 @@ getout:
 		strRef = ROOTMESSAGEFOLDER
 		
 		For Each NOD In ParentNode.Nodes
-			strNodeName = Mid(NOD.Name, Len(strRef) + 1)
+			' Node names are disk paths; where the system separator is "/" it is read as SEPCHAR.
+			strNodeName = Replace(Mid(NOD.Name, Len(strRef) + 1), System.IO.Path.DirectorySeparatorChar, SEPCHAR)
 			' Keeps only names that start with the Archive segment and split into exactly three
 			' parts. The first part is empty, so these are the year folders directly under
 			' Archive.

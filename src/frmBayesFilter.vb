@@ -76,6 +76,8 @@ ErrHandler:
         clsShared.cSettings.sSet("SaveToSpamScore", 0.7)
 
         ReadCurrentBayesSettings()
+        ' The combos show the defaults, so a following OK keeps them.
+        FillCombos()
 
         Exit Sub
 ErrHandler:
@@ -111,6 +113,7 @@ ErrHandler:
         cmbSpamminess.Items.Clear()
         cmbHeaderWordCount.Items.Clear()
         cmbSaveToSpamScore.Items.Clear()
+        cmbWordCount.Items.Clear()
 
         'Fill the spamminess combo
         For idx = 75 To 100

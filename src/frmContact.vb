@@ -155,8 +155,9 @@ L0:
     End Sub
 
 	Private Sub frmContact_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-		' Only a user close counts as cancelling. Closes from code keep the flag that Save set.
-		If e.CloseReason = CloseReason.UserClosing Then
+		' Only a user close counts as cancelling. Closes from code keep the flag that Save set; Mono
+		' reports the Hide that ends the dialog as a user close of the already hidden form.
+		If e.CloseReason = CloseReason.UserClosing AndAlso Visible Then
 			mvarCancelled = True
 		End If
 	End Sub

@@ -283,8 +283,8 @@ str_ERR:
 
     Private Sub frmContacts_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' A user close is turned into a cancel-and-hide so the form can be shown again. Other
-        ' close reasons go ahead normally.
-        If e.CloseReason = Windows.Forms.CloseReason.UserClosing Then
+        ' close reasons, and Mono's report of the Hide that ends the dialog, go ahead normally.
+        If e.CloseReason = Windows.Forms.CloseReason.UserClosing AndAlso Visible Then
             e.Cancel = True
             CancelAndClose()
         End If

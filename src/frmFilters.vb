@@ -628,9 +628,10 @@ PROC_ERR:
         If Me.ListView1.FocusedItem Is Nothing Then
             SearchString(1)
         Else
-            ' The search wraps to the start when the focus is on one of the last two rows.
-            If Me.ListView1.FocusedItem.Index + 1 < (Me.ListView1.Items.Count - 1) Then
-                SearchString(Me.ListView1.FocusedItem.Index + 1)
+            ' The search starts at the row after the focused one (1-based Index + 2) and wraps to
+            ' the start from the last row.
+            If Me.ListView1.FocusedItem.Index + 1 < Me.ListView1.Items.Count Then
+                SearchString(Me.ListView1.FocusedItem.Index + 2)
             Else
                 SearchString(1)
             End If
@@ -914,8 +915,9 @@ PROC_ERR:
                 TmpCol.StopProcessing = CheckVar(1)
             End If
         Loop
-        ' This commits the last filter, which has no following Filtername line to trigger it.
-        If TmpCol IsNot Nothing Then
+        ' This commits the last filter, which has no following Filtername line to trigger it. An
+        ' empty file has none, so no nameless filter is added.
+        If HadContent Then
             FilterCollection.Add(TmpCol, TmpCol.FilterName)
         End If
 

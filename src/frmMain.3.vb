@@ -123,12 +123,13 @@ PROC_ERR:
         Dim msgstore As String
         Dim item As ListViewItem
 
-        ' Every row in the list is used, not just the selected ones. Each message is trained one
-        ' way or the other.
+        ' Every message row in the list is used, not just the selected ones. Each message is trained
+        ' one way or the other. Account rows are named after the account, not a message, so they
+        ' are skipped.
         For Each item In ListServerMail.Items
             msgstore = item.Name
 
-            If msgstore <> "" Then
+            If msgstore <> "" AndAlso colHeaders.Contains(msgstore) Then
                 cMessage = colHeaders(msgstore)
 
                 ' Spam, suspicious and blocked colours all count as junk. Any other colour counts
@@ -243,7 +244,8 @@ PROC_ERR:
             cMessage = New SJMail.clsMessage
             SenderName = "RMP"
             AccountID = cAccounts.FirstActiveID
-            Account = cAccounts.Account(AccountID).ID
+            ' The sender address of the reminder (SpoolMessage's SenderEmail) is the account's address.
+            Account = cAccounts.Account(AccountID).ReturnAddress
             If Account = "" Then
                 MsgBox("Cannot send reminder email. You must configure a mail account to use this feature.")
                 Exit Sub

@@ -48,7 +48,6 @@ Partial Friend Class frmMain
 
             ElseIf Message.Ignored = True Then
                 oListView.Text = ""
-                Message.Subject = "N/A"
                 oListView.ImageKey = "ignore"
             Else
                 NewMail = True 'flag to play sound if all messages are not from blocked senders.
@@ -67,7 +66,8 @@ Partial Friend Class frmMain
             litem = oListView.SubItems.Add(Message.From)
             litem.Name = "from"
 
-            litem = oListView.SubItems.Add(Message.Subject)
+            ' An ignored message shows "N/A" as its subject; the cached header keeps its own subject.
+            litem = oListView.SubItems.Add(If(Message.Ignored, "N/A", Message.Subject))
             litem.Name = "subject"
 
             litem = oListView.SubItems.Add(Message.To_Email)

@@ -40,7 +40,8 @@ Friend Class frmResponseTemplate
         Dim MessageArray() As String = Split(MessageSubject, " ")
         If UBound(MessageArray) > 0 Then
 
-            For Each ThisNode In TreeView1.Nodes
+            ' The templates are the children of the "Reply templates" root node.
+            For Each ThisNode In TreeView1.Nodes.Item(0).Nodes
                 ThisScore = 0
                 For WordCount = 0 To UBound(MessageArray)
                     ' The score counts subject words found anywhere in the node text, ignoring

@@ -2,12 +2,14 @@
 ' (test.sh points XDG_CONFIG_HOME at a scratch folder), and the first-run wizard is answered with an
 ' account on the local mail servers that test.sh starts (tests/mailservers.sh).
 
+Imports System.Windows.Forms
 <CollectionDefinition("Program")>
 Public Class ProgramCollection
     Implements ICollectionFixture(Of ProgramFixture)
 End Class
 
 Public Class ProgramFixture
+    Implements IDisposable
     Friend Shared Main As frmMain
     Public Shared ReadOnly POP3Port As Integer = CInt(If(Environment.GetEnvironmentVariable("POP3_PORT"), "1110"))
     Public Shared ReadOnly SMTPPort As Integer = CInt(If(Environment.GetEnvironmentVariable("SMTP_PORT"), "2525"))
@@ -40,12 +42,23 @@ Public Class ProgramFixture
              End Sub)
     End Sub
 
+    ''' <summary>At the end of the run the tray icon goes and the forms are closed, so nothing is left to finalize.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        OnUi(Sub()
+                 Main.NotifyIcon1.Visible = False
+                 For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                     f.Dispose()
+                 Next
+             End Sub)
+    End Sub
+
     ''' <summary>Drops raw message texts into the POP3 user's maildir, as if they had been delivered.</summary>
     Public Shared Sub Deliver(ParamArray Messages() As String)
         For Each m In Messages
             Dim f = Path.Combine(Path.GetTempPath, Guid.NewGuid.ToString("N") & ".eml")
             File.WriteAllText(f, m.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
-            Shell("bash tests/mailservers.sh put """ & MailDir & """ """ & f & """", AppWinStyle.Hide, True)
+            ' The runner works in the test assembly's folder: the script is found from the repository (test.sh sets YMAIL_REPO).
+            Shell("bash """ & Path.Combine(If(Environment.GetEnvironmentVariable("YMAIL_REPO"), "."), "tests", "mailservers.sh") & """ put """ & MailDir & """ """ & f & """", AppWinStyle.Hide, True)
             File.Delete(f)
         Next
     End Sub

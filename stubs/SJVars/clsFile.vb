@@ -201,8 +201,11 @@ Namespace SJVars
             Return PathName
         End Function
 
+        ' Joins the two parts: a separator at the start of Path2 does not make it replace Path1
+        ' (frmArchive joins the message folder and "\Archive\Y2014").
         Public Function PathCombine(ByVal Path1 As String, ByVal Path2 As String) As String
-            Return Path.Combine(Path1, Path2)
+            If String.IsNullOrEmpty(Path1) Then Return Path2
+            Return Path.Combine(Path1, If(Path2, "").TrimStart("\"c, "/"c))
         End Function
 
         Public Function LastFolder(ByVal PathName As String) As String

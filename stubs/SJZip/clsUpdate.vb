@@ -12,12 +12,12 @@ Namespace SJZip
         Public Function AddOrUpdateMultipleFiles(ByVal ZipFilename As String, ByVal SourceFolder As String, ByVal Files As Collection) As Boolean
             Dim Zip As ZipFile = Nothing
             Try
-                Zip = New ZipFile(ZipFilename)
+                Zip = New ZipFile(SJVars.clsFile.Resolve(ZipFilename))
                 Zip.BeginUpdate()
                 Dim Done As Integer = 0
                 For Each Name As String In Files
                     If Zip.FindEntry(Name, True) >= 0 Then Zip.Delete(Name)
-                    Zip.Add(IO.Path.Combine(SourceFolder, Name), Name)
+                    Zip.Add(SJVars.clsFile.Resolve(IO.Path.Combine(SourceFolder, Name)), Name)
                     Done += 1
                     RaiseEvent UpdateProgress(Files.Count, Done)
                 Next

@@ -16,8 +16,10 @@ Namespace SJZip
         ''' <summary>Writes every added file (by its bare name) into ZipFilename. Returns 0 on success.</summary>
         Public Function MakeZipFile() As Integer
             Try
-                Using ZipOut As New ZipOutputStream(IO.File.Create(ZipFilename))
-                    For Each Filename As String In Files
+                ' Paths may differ in case from the disk (as the other file helpers allow).
+                Using ZipOut As New ZipOutputStream(IO.File.Create(SJVars.clsFile.Resolve(ZipFilename)))
+                    For Each Name As String In Files
+                        Dim Filename As String = SJVars.clsFile.Resolve(Name)
                         Dim Entry As New ZipEntry(IO.Path.GetFileName(Filename))
                         Entry.DateTime = IO.File.GetLastWriteTime(Filename)
                         ZipOut.PutNextEntry(Entry)

@@ -1,0 +1,64 @@
+' Issue 5 error paths of the POP3 and SMTP clients as the scanner shows them: wrong password, refused connection (check and send).
+Imports System.Windows.Forms
+
+<Collection("Program")>
+Public Class MailServerTests
+
+    ' Issue 5 / job 9: a wrong POP3 password comes back as the server's -ERR reply in the status bar and on the account row.
+    <Fact>
+    Public Sub WrongPop3PasswordShowsTheServerReply()
+        Dim Old = ScanSetServer(True, ProgramFixture.POP3Port, "wrong")
+        Try
+            ScanRun(Sub() ScanMain.tsbScan.PerformButtonClick())
+            OnUi(Sub()
+                     Assert.StartsWith("Error: 127.0.0.1: -ERR", ScanMain.tssDownload.Text)
+                     Assert.StartsWith("127.0.0.1: -ERR", ScanAccountStatus())
+                 End Sub)
+        Finally
+            ScanSetServer(True, Old.Item1, Old.Item2)
+        End Try
+    End Sub
+
+    ' Issue 5 / job 9: a refused POP3 connection is reported, and the next check works again.
+    <Fact>
+    Public Sub RefusedPop3ConnectionIsReported()
+        Dim Old = ScanSetServer(True, ScanClosedPort(), "secret")
+        Try
+            ScanRun(Sub() ScanMain.tsbScan.PerformButtonClick())
+            OnUi(Sub()
+                     Assert.Contains("refused", ScanMain.tssDownload.Text, StringComparison.OrdinalIgnoreCase)
+                     Assert.StartsWith("Error: ", ScanMain.tssDownload.Text)
+                     Assert.Contains("refused", ScanAccountStatus(), StringComparison.OrdinalIgnoreCase)
+                 End Sub)
+        Finally
+            ScanSetServer(True, Old.Item1, Old.Item2)
+        End Try
+        ProgramFixture.ClearServers()
+        ScanRun(Sub() ScanMain.tsbScan.PerformButtonClick())
+        OnUi(Sub() Assert.Equal("No messages", ScanAccountStatus()))
+    End Sub
+
+    ' Issue 5 / job 13: a refused SMTP connection shows message boxes, and the message stays in the Outbox.
+    <Fact>
+    Public Sub RefusedSmtpConnectionKeepsTheOutbox()
+        Dim T = ScanMarker()
+        Dim Spooled = ""
+        OnUi(Sub()
+                 Dim m As New clsMessage With {.FromAccountID = ScanAccount.ID, .To_Email = "friend@localhost", .Subject = "stuck " & T, .MessageBody = "x"}
+                 Assert.True(New clsSendmailWrapperNew().SpoolMessage(m))
+             End Sub)
+        Spooled = ScanFilesWith(OUTBOXFOLDER, "stuck " & T).Single()
+        Dim Old = ScanSetServer(False, ScanClosedPort(), "")
+        Dim Seen = Messages.Count
+        Try
+            ScanRun(Sub() ScanMain.tsmSendOutbound.PerformClick())
+            WaitFor(Function() Messages.Skip(Seen).Any(Function(s) s.Contains("Could not connect to server")))
+            Assert.Contains(Messages.Skip(Seen), Function(s) s.ToLowerInvariant().Contains("refused"))
+            Assert.True(File.Exists(Spooled))
+            Assert.DoesNotContain(ProgramFixture.SentToServer(), Function(s) s.Contains("stuck " & T))
+        Finally
+            ScanSetServer(False, Old.Item1, Old.Item2)
+            File.Delete(Spooled)
+        End Try
+    End Sub
+End Class
