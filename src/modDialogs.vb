@@ -8,7 +8,13 @@ Option Explicit On
 Module modDialogs
 
     Public Sub EnableFormsAfterDialog(ByVal sender As Object, ByVal e As EventArgs)
-        Dim OpenForms As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+        Dim OpenForms As List(Of Form)
+        Try
+            OpenForms = Application.OpenForms.Cast(Of Form).ToList()
+        Catch ex As InvalidOperationException
+            ' A form opened or closed on another thread (a worker's MsgBox) meanwhile: next idle.
+            Exit Sub
+        End Try
         If OpenForms.Any(Function(f) f.Modal AndAlso f.Visible) Then Exit Sub
         For Each f As Form In OpenForms
             If Not f.Enabled Then f.Enabled = True

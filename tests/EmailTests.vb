@@ -245,16 +245,24 @@ Public Class EmailTests
                                    Next
                                    c.cmdSelect.PerformClick()
                                End Sub)
+        ' Each pick in its own UI step, with the queue run between, as a user's clicks come.
+        Dim w As frmEmail = Nothing
         OnUi(Sub()
-                 Dim w = CmpNewComposer()
+                 w = CmpNewComposer()
                  Pick = {"Ann" & Id}
                  w.cmdPickTo.PerformClick()
-                 Assert.True(Seen <> "", "contacts form not shown; CanSelect=" & w.cmdPickTo.CanSelect)
+                 Assert.True(Seen <> "", "contacts form not shown")
                  Assert.Equal("Ann" & Id & " <ann" & Id & "@localhost>", w.txtTo.Text)
+             End Sub)
+        Pump(300)
+        OnUi(Sub()
                  Pick = {"Ben" & Id}
                  w.txtCC.Text = "x@localhost"
                  w.cmdPickCC.PerformClick()
                  Assert.Equal("x@localhost;Ben" & Id & " <ben" & Id & "@localhost>", w.txtCC.Text)
+             End Sub)
+        Pump(300)
+        OnUi(Sub()
                  Pick = {"Ann" & Id, "Ben" & Id}
                  w.cmdPickTo.PerformClick()
                  Assert.Equal("Ann" & Id & " <ann" & Id & "@localhost>", w.txtTo.Text)
@@ -349,7 +357,7 @@ Public Class EmailTests
                  w.ctxTemplates.PerformClick()
                  w.Close()
              End Sub)
-        Assert.Equal("subject:Saved subject" & Environment.NewLine & "attachment:file.pdf" & Environment.NewLine & "Saved body", File.ReadAllText(Saved))
+        Assert.Equal("subject:Saved subject" & vbCrLf & "attachment:file.pdf" & vbCrLf & "Saved body", File.ReadAllText(Saved))
     End Sub
 
     ' Job 61: snippets from Snippets.txt ("Folder\Title, text", ^m = new line, # skipped) fill the

@@ -44,8 +44,19 @@ Public Module TestUi
         Answers(GetType(T)) = Sub(f) Handler(DirectCast(f, T))
     End Sub
 
+    ''' <summary>Stops answering forms of type T (a test that registered an answer removes it when done).</summary>
+    Public Sub ClearAnswer(Of T As Form)()
+        OnUi(Sub() Answers.Remove(GetType(T)))
+    End Sub
+
     Private Sub AnswerOpenDialogs(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+        Dim Open As List(Of Form)
+        Try
+            Open = Application.OpenForms.Cast(Of Form).ToList()
+        Catch ex As InvalidOperationException
+            Exit Sub ' a form opened or closed on another thread (a worker's MsgBox): next tick
+        End Try
+        For Each f As Form In Open
             If Not f.Visible OrElse Not f.Modal Then Continue For
             If Answers.ContainsKey(f.GetType) Then
                 Answers(f.GetType)(f)
