@@ -233,7 +233,7 @@ ErrFinish:
         tssUpload.Image = My.Resources.yMail_List_Hi
         Me.Invoke(New MailerFinishSendHandler(AddressOf MailerNotifyFinishedSending), New Object() {"Upload Failed"})
 
-        MsgBox(StatusMsg)
+        Me.Invoke(New MethodInvoker(Sub() MsgBox(StatusMsg)))
 
         Sending = False
 

@@ -351,9 +351,10 @@ Public Class MailerMoreTests
         MlrShow(m, Folder)
         OnUi(Sub()
                  ' Sorted by the Received column, oldest first, as a click on its header does.
-                 Do
+                 For Click = 1 To 2
                      MlrRaise(m.ListView1, "OnColumnClick", New ColumnClickEventArgs(4))
-                 Loop Until m.ListView1.Items(0).SubItems("subject").Text = "First " & Id
+                     If m.ListView1.Items(0).SubItems("subject").Text = "First " & Id Then Exit For
+                 Next
                  m.tsmSelectEarliestDupes.PerformClick()
                  Assert.Equal({"First " & Id}, m.ListView1.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.SubItems("subject").Text))
                  Clipboard.SetText("bob" & Id & "@localhost")

@@ -8,11 +8,14 @@ Friend Module MlrHelp
     Function MlrMailer() As frmMailer
         Dim m As frmMailer = Nothing
         Answer(Of frmHint)(Sub(h) h.cmdOK.PerformClick())
+        ' After a dialog (the scanner's hint) Mono enables the windows only once the UI is idle, and a
+        ' disabled window ignores clicks and Close: wait for that before and after the switch.
+        WaitFor(Function() ProgramFixture.Main.Enabled)
         OnUi(Sub()
                  m = CType(GetType(frmMain).GetField("_fMailer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ProgramFixture.Main), frmMailer)
                  If Not m.Loaded OrElse Not m.Visible Then ProgramFixture.Main.tsbMailer.PerformClick()
              End Sub)
-        WaitFor(Function() m.Loaded AndAlso m.Visible AndAlso m.TreeView1.Nodes.Count > 0)
+        WaitFor(Function() m.Loaded AndAlso m.Visible AndAlso m.Enabled AndAlso m.TreeView1.Nodes.Count > 0)
         Return m
     End Function
 

@@ -298,6 +298,9 @@ Public Class ScannerTests
                  Assert.True(New clsSendmailWrapperNew().SpoolMessage(m))
                  Spooled = ScanFilesWith(OUTBOXFOLDER, T).Single()
                  Mailer.TreeView1.SelectedNode = Node(OUTBOXFOLDER)
+                 ' A send earlier in the run leaves the Outbox cache filled, without this message spooled
+                 ' past the mailer: the list's "Rescan Folder" reads the disk again, as a user would.
+                 Mailer.ctxRescanFolder.PerformClick()
              End Sub)
         Pump(500)
         OnUi(Sub()

@@ -18,8 +18,7 @@ Friend Module CfgUi
         Answer(Of T)(Sub(f)
                          ' Not while a message box from its Load is still open: the form isn't filled yet.
                          If Application.OpenForms.Cast(Of Form).Any(Function(o) o.Visible AndAlso o.GetType.Name = "MessageBoxForm") Then Exit Sub
-                         Answer(Of T)(Sub(g)
-                                      End Sub)
+                         ClearAnswer(Of T)() ' answered once: a later T is left to whoever opens it
                          ' Run after this timer tick, so that dialogs the handler opens get answered too.
                          f.BeginInvoke(New MethodInvoker(Sub()
                                                              Try
@@ -81,7 +80,8 @@ Friend Module CfgUi
                  m = CType(GetType(frmMain).GetField("_fMailer", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(ProgramFixture.Main), frmMailer)
                  If Not m.Loaded OrElse Not m.Visible Then CfgScanner.tsbMailer.PerformClick()
              End Sub)
-        WaitFor(Function() m.Loaded AndAlso m.TreeView1.Nodes.Count > 0)
+        ' The mailer's hint leaves it disabled until the UI is idle (modDialogs), and then it ignores clicks.
+        WaitFor(Function() m.Loaded AndAlso m.Enabled AndAlso m.TreeView1.Nodes.Count > 0)
         Return m
     End Function
 
@@ -217,8 +217,12 @@ Public Class SettingsTests
     <Fact>
     Public Sub OkSavesTheOptions()
         Dim Bounce = CfgUnique(), Sig = CfgUnique(), Shown = ""
-        Dim OldSig = ""
-        OnUi(Sub() OldSig = cSigs.DefaultSig)
+        Dim OldSig = "", OldBounce = "", OldTimeout = ""
+        OnUi(Sub()
+                 OldSig = cSigs.DefaultSig
+                 OldBounce = cSettings.sGet("BOUNCESUBJECT", "Failure Notice")
+                 OldTimeout = cSettings.sGet("MailTimeout", "30")
+             End Sub)
         CfgModal(Of frmSettings)(Sub() CfgScanner.tsbSettings.PerformButtonClick(),
             Sub(f)
                 f.txtBounceSubject.Text = Bounce
@@ -233,6 +237,9 @@ Public Class SettingsTests
         CfgModal(Of frmSettings)(Sub() CfgScanner.tsbSettings.PerformButtonClick(),
             Sub(f)
                 Shown = f.txtBounceSubject.Text
+                ' Later tests (a bounce) use these options: OK stores them back as they were.
+                f.txtBounceSubject.Text = OldBounce
+                f.txtTimeout.Text = OldTimeout
                 f.txtSig.Text = OldSig
                 CfgClick(f.cmdOK)
             End Sub)
@@ -246,6 +253,7 @@ Public Class SettingsTests
     Public Sub OkRefusesBadValuesAndResetsBadPaths()
         Dim Marker = CfgUnique()
         OnUi(Sub()
+                 Dim OldBounce = cSettings.sGet("BOUNCESUBJECT", "Failure Notice")
                  Dim f As New frmSettings
                  f.Show()
                  Try
@@ -280,6 +288,7 @@ Public Class SettingsTests
                      Assert.Equal(SETTINGSFOLDER.TrimEnd("\"c, "/"c), FILTERFOLDER.TrimEnd("\"c, "/"c))
                  Finally
                      f.Close()
+                     cSettings.sSet("BOUNCESUBJECT", OldBounce) ' as it was, for a later bounce
                  End Try
              End Sub)
     End Sub

@@ -46,7 +46,7 @@ Public Module TestUi
 
     ''' <summary>Stops answering forms of type T (a test that registered an answer removes it when done).</summary>
     Public Sub ClearAnswer(Of T As Form)()
-        OnUi(Sub() Answers.Remove(GetType(T)))
+        Answers.Remove(GetType(T))
     End Sub
 
     Private Sub AnswerOpenDialogs(ByVal sender As Object, ByVal e As EventArgs)
