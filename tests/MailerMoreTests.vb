@@ -181,7 +181,7 @@ Public Class MailerMoreTests
                  Next
              End Sub)
         Dim Csv = Path.Combine(Path.GetTempPath, "mlr-" & Id & ".csv")
-        MlrAnswerFileDialog(Csv)
+        CmpAnswerFileDialog(Csv)
         OnUi(Sub() m.ctxExportAllAddresses.PerformClick())
         Assert.Equal({"kim" & Id & "@localhost", "lee" & Id & "@localhost"}, File.ReadAllLines(Csv).OrderBy(Function(s) s))
         File.Delete(Csv)
@@ -192,34 +192,6 @@ Public Class MailerMoreTests
                  Assert.True(Contacts.ContactExists("Kim " & Id, "kim" & Id & "@localhost"))
              End Sub)
     End Sub
-
-    ''' <summary>Answers the next file dialog (Mono's FileDialog form) with FullPath.</summary>
-    Private Sub MlrAnswerFileDialog(ByVal FullPath As String)
-        OnUi(Sub()
-                 Dim t As New Timer With {.Interval = 50}
-                 AddHandler t.Tick, Sub()
-                                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                            Dim Owner = If(f.Visible, FieldOf(f, "owner"), Nothing)
-                                            If TypeOf Owner Is FileDialog Then
-                                                t.Stop()
-                                                DirectCast(FieldOf(Owner, "fileNameComboBox"), ComboBox).Text = FullPath
-                                                DirectCast(FieldOf(Owner, "openSaveButton"), Button).PerformClick()
-                                            End If
-                                        Next
-                                    End Sub
-                 t.Start()
-             End Sub)
-    End Sub
-
-    Private Function FieldOf(ByVal o As Object, ByVal Name As String) As Object
-        Dim t = o.GetType
-        Do While t IsNot Nothing
-            Dim fi = t.GetField(Name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
-            If fi IsNot Nothing Then Return fi.GetValue(o)
-            t = t.BaseType
-        Loop
-        Return Nothing
-    End Function
 
     ' Job 48: a "name,folder" line of SuggestionFiles.txt becomes a menu item (as the mailer's Load
     ' builds it); clicking it appends the sender and text to that file, marks the message read and
