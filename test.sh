@@ -15,10 +15,12 @@ fi
 RUN="${YMAIL_TESTRUN:-$PWD/.testrun}"
 rm -rf "$RUN"; mkdir -p "$RUN/config" "$RUN/home"
 export POP3_PORT=${POP3_PORT:-11110} SMTP_PORT=${SMTP_PORT:-12525}
-bash tests/mailservers.sh start "$RUN/mail" || exit 1
-trap 'bash tests/mailservers.sh stop "$RUN/mail"' EXIT
+# The servers' state lives under /tmp: dovecot's users can't reach a checkout inside a private folder.
+MAIL=$(mktemp -d /tmp/ymail-mail.XXXXXX)
+bash tests/mailservers.sh start "$MAIL" || exit 1
+trap 'bash tests/mailservers.sh stop "$MAIL"; rm -rf "$MAIL"' EXIT
 export YMAIL_XUNIT_CONSOLE="$NUGET/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" YMAIL_REPO="$PWD"
-export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" XDG_CONFIG_HOME="$RUN/config" HOME="$RUN/home" YMAIL_MAILDIR="$RUN/mail"
+export MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" XDG_CONFIG_HOME="$RUN/config" HOME="$RUN/home" YMAIL_MAILDIR="$MAIL"
 xvfb-run -a mono "$NUGET/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
     "$DLL" -parallel none -noappdomain -xml "$RUN/results.xml" "$@"
 rc=$?
