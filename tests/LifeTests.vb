@@ -217,6 +217,8 @@ Public Class LifeTests
         Try
             OnUi(Sub()
                      Environment.SetEnvironmentVariable("PATH", Bin & ":" & OldPath)
+                     ' An earlier test may have asked first, without espeak-ng on the PATH: ask again.
+                     GetType(modSubs).GetField("AlreadyTested", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, False)
                      Assert.True(SpeechAvailable())
                      cSpeech = New SJSpeech.clsTalker
                      Environment.SetEnvironmentVariable("PATH", OldPath)
