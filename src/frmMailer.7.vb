@@ -209,12 +209,13 @@ Partial Friend Class frmMailer
         cC.strName = sDisplayname
 
         sKey = sDisplayname & sEmail
+        Dim Known As Boolean = Contacts.ContactExists(sDisplayname, sEmail)
 
-        'ADD NEW ADDRESS TO COLLECTION AND FILE BUT WITHOUT UPDATING EDITFORM
-        Contacts.UpdateContact(cC)
+        'ADD NEW ADDRESS TO COLLECTION AND FILE BUT WITHOUT UPDATING EDITFORM (A KNOWN CONTACT STAYS AS IT IS)
+        Contacts.AddContact(cC)
 
         ' SHOW EDITFORM AND GIVE OPPORTUNITY FOR EDITING
-        If Not EditContact(sKey) Then
+        If Not EditContact(sKey) AndAlso Not Known Then
             Contacts.RemoveByKey(sKey)
         End If
 

@@ -161,9 +161,9 @@ Public Class MailerMoreTests
         Assert.Contains("m1.eml", Log)
     End Sub
 
-    ' Jobs 46/47: "Add to Contacts" keeps the sender after the editor's Save (fails on Mono, whose
-    ' modal loop reports the Save's Hide as a user close, so frmContact counts it as Cancel) and drops it after Cancel;
-    ' "Export all email addresses" writes each selected sender's address to the chosen file.
+    ' Jobs 46/47: "Add to Contacts" keeps a new sender after the editor's Save and drops it after
+    ' Cancel; a known contact keeps its other fields through both. "Export all email addresses"
+    ' writes each selected sender's address to the chosen file.
     <Fact>
     Public Sub SenderToContactsAndAddressesExported()
         Dim Id = MlrId()
@@ -190,6 +190,14 @@ Public Class MailerMoreTests
                  MlrClick(m, "Hi " & Id)
                  m.ctxAddSenderToContacts.PerformClick()
                  Assert.True(Contacts.ContactExists("Kim " & Id, "kim" & Id & "@localhost"))
+                 Contacts.Item("Kim " & Id & "kim" & Id & "@localhost").strHint = "met " & Id
+                 m.ctxAddSenderToContacts.PerformClick()
+                 Assert.Equal("met " & Id, Contacts.Item("Kim " & Id & "kim" & Id & "@localhost").strHint)
+             End Sub)
+        Answer(Of frmContact)(Sub(f) f.cmdCancel.PerformClick())
+        OnUi(Sub()
+                 m.ctxAddSenderToContacts.PerformClick()
+                 Assert.Equal("met " & Id, Contacts.Item("Kim " & Id & "kim" & Id & "@localhost").strHint)
              End Sub)
     End Sub
 
