@@ -835,8 +835,9 @@ gotError:
                         "ReplyTo: " & CurrentMessage.ReplyTo & vbCr & vbCr
         End If
 
-        ' Each stored entry ends with a line holding only a dot.
-        sAllText = vbCr & sDetailOfSender & txtMessage.Text & vbCrLf & "." & vbCrLf
+        ' Each stored entry starts with the Message-ID line looked for below and ends with a line
+        ' holding only a dot.
+        sAllText = vbCr & "Message-ID: " & CurrentMessage.MessageID & vbCr & sDetailOfSender & txtMessage.Text & vbCrLf & "." & vbCrLf
 
         cFile.ReadTextFile(sFile, sMailbox)
         ' A message whose Message-ID is already in the file is not added again, and no reply is

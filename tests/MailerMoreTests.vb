@@ -203,7 +203,8 @@ Public Class MailerMoreTests
 
     ' Job 48: a "name,folder" line of SuggestionFiles.txt becomes a menu item (as the mailer's Load
     ' builds it); clicking it appends the sender and text to that file, marks the message read and
-    ' replied and opens a reply with the suggestion header for that program.
+    ' replied and opens a reply with the suggestion header for that program; a second click adds
+    ' nothing and opens no second reply.
     <Fact>
     Public Sub SuggestionIsFiledAndAReplyPrepared()
         Dim Id = MlrId()
@@ -220,7 +221,8 @@ Public Class MailerMoreTests
                      GetType(frmMailer).GetMethod("FillSuggestionMenu", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {m.ctxAddSuggestionTo, List, False})
                      MlrClick(m, "Idea " & Id)
                      Dim Before = Application.OpenForms.OfType(Of frmEmail).Where(Function(f) f.Visible).ToList()
-                     m.ctxAddSuggestionTo.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Prog" & Id).PerformClick()
+                     Dim Item = m.ctxAddSuggestionTo.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Prog" & Id)
+                     Item.PerformClick()
                      Dim Text = File.ReadAllText(Target)
                      Assert.Contains("Sender:", Text)
                      Assert.Contains("make it blue " & Id, Text)
@@ -232,6 +234,9 @@ Public Class MailerMoreTests
                      Assert.Contains("Your idea for Prog" & Id & " is noted.", w.TB1.Text)
                      Assert.Contains("> make it blue " & Id, w.TB1.Text)
                      w.Hide()
+                     Item.PerformClick()
+                     Assert.Equal(Text, File.ReadAllText(Target))
+                     Assert.DoesNotContain(Application.OpenForms.OfType(Of frmEmail), Function(f) f.Visible AndAlso Not Before.Contains(f))
                  End Sub)
         Finally
             File.Delete(List)
