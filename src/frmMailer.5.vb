@@ -651,10 +651,9 @@ L0:
                 cDelay.RegularDoEvents()
 
                 For j = i + 1 To lngItemCount
-                    ' Column 3 is the subject (column 2 is the sender's name).
-                    If clsShared.cText.StringsEqual(ListView1.Items(i - 1).SubItems(3).Text, ListView1.Items(j - 1).SubItems(3).Text) Then
-                        'Subject matches so select that one
-                        ListView1.Items(i).Selected = True
+                    If clsShared.cText.StringsEqual(ListView1.Items(i - 1).SubItems(2).Text, ListView1.Items(j - 1).SubItems(2).Text) Then
+                        'Sender's name matches so select that one
+                        ListView1.Items(i - 1).Selected = True
                     ElseIf (AllSenders.Item(i) = AllSenders.Item(j)) Then
                         ListView1.Items(i - 1).Selected = True
                     End If

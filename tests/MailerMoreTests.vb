@@ -325,13 +325,15 @@ Public Class MailerMoreTests
     End Sub
 
     ' Job 52: "Select earliest messages with identical sender" selects the earlier of two messages
-    ' from one sender and nothing else; "Select emails listed on clipboard" selects that sender's.
+    ' from one sender and nothing else (not two with one subject from different senders); "Select
+    ' emails listed on clipboard" selects that sender's.
     <Fact>
     Public Sub DupesAndClipboardSendersAreSelected()
         Dim Id = MlrId()
         Dim Folder = MlrFolder(MlrMsg("Ann <ann" & Id & "@localhost>", "First " & Id, "x", "X-Message-Read: 1", "X-Receive-Date: 2026-01-01 10:00:00"),
                                MlrMsg("Bob <bob" & Id & "@localhost>", "Middle " & Id, "y", "X-Message-Read: 1", "X-Receive-Date: 2026-01-02 10:00:00"),
-                               MlrMsg("Ann <ann" & Id & "@localhost>", "Last " & Id, "z", "X-Message-Read: 1", "X-Receive-Date: 2026-01-03 10:00:00"))
+                               MlrMsg("Ann <ann" & Id & "@localhost>", "Last " & Id, "z", "X-Message-Read: 1", "X-Receive-Date: 2026-01-03 10:00:00"),
+                               MlrMsg("Zed <zed" & Id & "@localhost>", "Middle " & Id, "w", "X-Message-Read: 1", "X-Receive-Date: 2026-01-04 10:00:00"))
         Dim m = MlrMailer()
         MlrShow(m, Folder)
         OnUi(Sub()
