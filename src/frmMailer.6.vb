@@ -574,7 +574,7 @@ gotError:
             ' Cache for next time
             cFile.EraseFile(FOLDER_LIST)
 
-            TreeView1.Nodes.Remove(TreeView1.SelectedNode)
+            TreeView1.SelectedNode.Remove()
 
         Catch ex As Exception
             cLog.ShowMinorError(ex.Message)

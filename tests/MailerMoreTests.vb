@@ -267,7 +267,7 @@ Public Class MailerMoreTests
     End Sub
 
     ' Job 50: "Create new folder" (frmNewFolder answered) makes the folder and its tree node; "Delete
-    ' selected folder" refuses a folder holding messages and erases an empty one.
+    ' selected folder" refuses a folder holding messages and erases an empty one and its node.
     <Fact>
     Public Sub FoldersAreCreatedAndDeleted()
         Dim Name = "MlrNew" & MlrId()
@@ -291,6 +291,7 @@ Public Class MailerMoreTests
                  m.ctxDeleteFolder.PerformClick()
                  Assert.False(Directory.Exists(Full))
                  Assert.False(File.Exists(FOLDER_LIST))
+                 Assert.Empty(m.TreeView1.Nodes.Find(LCase(Full), True))
              End Sub)
     End Sub
 
