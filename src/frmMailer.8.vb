@@ -362,9 +362,10 @@ ErrHandler:
             cDelay.RegularDoEvents()
         Next
 
-        ' The inbox count and list are rebuilt from what is left in it.
+        ' The inbox count and list are rebuilt from what is left in it, and the tree (with its
+        ' counts) to show any folder a rule made.
         RescanSingleFolder(INBOXFOLDER, cFile.LastFolder(INBOXFOLDER))
-        UpdateNodes()
+        cMailer.PopulateFolders(True)
         cSubs.NormalMouse()
         Exit Sub
 

@@ -352,7 +352,8 @@ Public Class MailerMoreTests
     End Sub
 
     ' Job 53: "Apply Inbox filters" runs the inbox rules over the mail in the Inbox: a "move to folder"
-    ' rule moves the matching message (still unread) and leaves the others.
+    ' rule moves the matching message (still unread) into that folder, new in the tree, and leaves
+    ' the others.
     <Fact>
     Public Sub InboxFiltersMoveMailAlreadyInTheInbox()
         Dim Id = MlrId()
@@ -369,6 +370,7 @@ Public Class MailerMoreTests
             OnUi(Sub()
                      fLocalFilters.ReloadFilters(True)
                      m.tsmApplyInboxFilters.PerformClick()
+                     Assert.Single(m.TreeView1.Nodes.Find(LCase(Path.Combine(ROOTMESSAGEFOLDER, Dest)), True))
                  End Sub)
             Dim Moved = MlrFilesWith(Path.Combine(ROOTMESSAGEFOLDER, Dest), "Subject: rulemove" & Id).Single()
             Assert.False(ReadMessageHeader(Moved).Read)
