@@ -161,9 +161,9 @@ Public Class MailerMoreTests
         Assert.Contains("m1.eml", Log)
     End Sub
 
-    ' Jobs 46/47: "Add to Contacts" keeps the sender after the editor's Save (fails on Mono, whose
-    ' modal loop reports the Save's Hide as a user close, so frmContact counts it as Cancel) and drops it after Cancel;
-    ' "Export all email addresses" writes each selected sender's address to the chosen file.
+    ' Jobs 46/47: "Add to Contacts" keeps a new sender after the editor's Save and drops it after
+    ' Cancel; a known contact keeps its other fields through both. "Export all email addresses"
+    ' writes each selected sender's address to the chosen file.
     <Fact>
     Public Sub SenderToContactsAndAddressesExported()
         Dim Id = MlrId()
@@ -190,12 +190,21 @@ Public Class MailerMoreTests
                  MlrClick(m, "Hi " & Id)
                  m.ctxAddSenderToContacts.PerformClick()
                  Assert.True(Contacts.ContactExists("Kim " & Id, "kim" & Id & "@localhost"))
+                 Contacts.Item("Kim " & Id & "kim" & Id & "@localhost").strHint = "met " & Id
+                 m.ctxAddSenderToContacts.PerformClick()
+                 Assert.Equal("met " & Id, Contacts.Item("Kim " & Id & "kim" & Id & "@localhost").strHint)
+             End Sub)
+        Answer(Of frmContact)(Sub(f) f.cmdCancel.PerformClick())
+        OnUi(Sub()
+                 m.ctxAddSenderToContacts.PerformClick()
+                 Assert.Equal("met " & Id, Contacts.Item("Kim " & Id & "kim" & Id & "@localhost").strHint)
              End Sub)
     End Sub
 
     ' Job 48: a "name,folder" line of SuggestionFiles.txt becomes a menu item (as the mailer's Load
     ' builds it); clicking it appends the sender and text to that file, marks the message read and
-    ' replied and opens a reply with the suggestion header for that program.
+    ' replied and opens a reply with the suggestion header for that program; a second click adds
+    ' nothing and opens no second reply.
     <Fact>
     Public Sub SuggestionIsFiledAndAReplyPrepared()
         Dim Id = MlrId()
@@ -212,7 +221,8 @@ Public Class MailerMoreTests
                      GetType(frmMailer).GetMethod("FillSuggestionMenu", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(m, {m.ctxAddSuggestionTo, List, False})
                      MlrClick(m, "Idea " & Id)
                      Dim Before = Application.OpenForms.OfType(Of frmEmail).Where(Function(f) f.Visible).ToList()
-                     m.ctxAddSuggestionTo.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Prog" & Id).PerformClick()
+                     Dim Item = m.ctxAddSuggestionTo.DropDownItems.Cast(Of ToolStripItem).Single(Function(i) i.Text = "Prog" & Id)
+                     Item.PerformClick()
                      Dim Text = File.ReadAllText(Target)
                      Assert.Contains("Sender:", Text)
                      Assert.Contains("make it blue " & Id, Text)
@@ -224,6 +234,9 @@ Public Class MailerMoreTests
                      Assert.Contains("Your idea for Prog" & Id & " is noted.", w.TB1.Text)
                      Assert.Contains("> make it blue " & Id, w.TB1.Text)
                      w.Hide()
+                     Item.PerformClick()
+                     Assert.Equal(Text, File.ReadAllText(Target))
+                     Assert.DoesNotContain(Application.OpenForms.OfType(Of frmEmail), Function(f) f.Visible AndAlso Not Before.Contains(f))
                  End Sub)
         Finally
             File.Delete(List)
@@ -254,7 +267,7 @@ Public Class MailerMoreTests
     End Sub
 
     ' Job 50: "Create new folder" (frmNewFolder answered) makes the folder and its tree node; "Delete
-    ' selected folder" refuses a folder holding messages and erases an empty one.
+    ' selected folder" refuses a folder holding messages and erases an empty one and its node.
     <Fact>
     Public Sub FoldersAreCreatedAndDeleted()
         Dim Name = "MlrNew" & MlrId()
@@ -278,6 +291,7 @@ Public Class MailerMoreTests
                  m.ctxDeleteFolder.PerformClick()
                  Assert.False(Directory.Exists(Full))
                  Assert.False(File.Exists(FOLDER_LIST))
+                 Assert.Empty(m.TreeView1.Nodes.Find(LCase(Full), True))
              End Sub)
     End Sub
 
@@ -312,13 +326,15 @@ Public Class MailerMoreTests
     End Sub
 
     ' Job 52: "Select earliest messages with identical sender" selects the earlier of two messages
-    ' from one sender and nothing else; "Select emails listed on clipboard" selects that sender's.
+    ' from one sender and nothing else (not two with one subject from different senders); "Select
+    ' emails listed on clipboard" selects that sender's.
     <Fact>
     Public Sub DupesAndClipboardSendersAreSelected()
         Dim Id = MlrId()
         Dim Folder = MlrFolder(MlrMsg("Ann <ann" & Id & "@localhost>", "First " & Id, "x", "X-Message-Read: 1", "X-Receive-Date: 2026-01-01 10:00:00"),
                                MlrMsg("Bob <bob" & Id & "@localhost>", "Middle " & Id, "y", "X-Message-Read: 1", "X-Receive-Date: 2026-01-02 10:00:00"),
-                               MlrMsg("Ann <ann" & Id & "@localhost>", "Last " & Id, "z", "X-Message-Read: 1", "X-Receive-Date: 2026-01-03 10:00:00"))
+                               MlrMsg("Ann <ann" & Id & "@localhost>", "Last " & Id, "z", "X-Message-Read: 1", "X-Receive-Date: 2026-01-03 10:00:00"),
+                               MlrMsg("Zed <zed" & Id & "@localhost>", "Middle " & Id, "w", "X-Message-Read: 1", "X-Receive-Date: 2026-01-04 10:00:00"))
         Dim m = MlrMailer()
         MlrShow(m, Folder)
         OnUi(Sub()
@@ -336,7 +352,8 @@ Public Class MailerMoreTests
     End Sub
 
     ' Job 53: "Apply Inbox filters" runs the inbox rules over the mail in the Inbox: a "move to folder"
-    ' rule moves the matching message (still unread) and leaves the others.
+    ' rule moves the matching message (still unread) into that folder, new in the tree, and leaves
+    ' the others.
     <Fact>
     Public Sub InboxFiltersMoveMailAlreadyInTheInbox()
         Dim Id = MlrId()
@@ -353,6 +370,7 @@ Public Class MailerMoreTests
             OnUi(Sub()
                      fLocalFilters.ReloadFilters(True)
                      m.tsmApplyInboxFilters.PerformClick()
+                     Assert.Single(m.TreeView1.Nodes.Find(LCase(Path.Combine(ROOTMESSAGEFOLDER, Dest)), True))
                  End Sub)
             Dim Moved = MlrFilesWith(Path.Combine(ROOTMESSAGEFOLDER, Dest), "Subject: rulemove" & Id).Single()
             Assert.False(ReadMessageHeader(Moved).Read)
