@@ -92,7 +92,7 @@ ErrHandler:
 
 #Region "Message list"
     ''' <summary>
-    ''' Fills the folder's cache on first use and lists it through cMailer, which ends in
+    ''' Brings the folder's cache in line with the disk and lists it through cMailer, which ends in
     ''' cMailer_FinishedAddingMessages (that calls EndUpdate).
     ''' </summary>
     Private Sub PopulateListView(ByVal FolderName As String, ByVal FolderPath As String)
@@ -100,7 +100,7 @@ ErrHandler:
         Dim C As clsCache
 
         C = FindCache(FolderPath)
-        If Not C.CacheFilled Then C.FillCache(FolderName, FolderPath)
+        C.FillCache(FolderName, FolderPath)
 
         ListView1.BeginUpdate()
         cMailer.PopulateFromCache(C, ShowUnreadOnly(FolderPath), cFile.FileExists(IO.Path.Combine(FolderPath, UNREADHIGH_ONLY_FILE)), TagFilter, SearchString)

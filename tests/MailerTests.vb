@@ -95,8 +95,8 @@ End Module
 Public Class MailerTests
 
     ' Job 31/32 (issue 8): a folder's messages are listed from its cache (unread in bold, count on the
-    ' node); the tree's "Rescan" lists the cache again, the list's "Rescan Folder" brings it in line
-    ' with the disk; clicking a row previews its body.
+    ' node); the tree's "Rescan" and the list's "Rescan Folder" bring it in line with the disk;
+    ' clicking a row previews its body.
     <Fact>
     Public Sub FolderIsListedFromItsCacheAndPreviewed()
         Dim Id = MlrId()
@@ -118,11 +118,13 @@ Public Class MailerTests
                  MlrClick(m, "Unread " & Id)
                  Assert.Contains("alpha body " & Id, m.txtMessage.Text)
 
-                 ' The tree's Rescan lists the folder from its cache; a file gone from disk stays listed …
+                 ' The tree's Rescan (issue 14) and the list's "Rescan Folder" bring the list in line with the disk.
                  File.Delete(Path.Combine(Folder, "m2.eml"))
+                 File.WriteAllText(Path.Combine(Folder, "m3.eml"), MlrMsg("Cy <cy@localhost>", "New " & Id, "x"))
                  m.RescanToolStripMenuItem.PerformClick()
-                 Assert.Equal(2, m.ListView1.Items.Count)
-                 ' … until the list's "Rescan Folder" scans the disk again.
+                 Assert.Equal({"New " & Id, "Unread " & Id}, MlrSubjects(m))
+                 Assert.Equal(Path.GetFileName(Folder) & " (2)", Node.Text)
+                 File.Delete(Path.Combine(Folder, "m3.eml"))
                  m.ctxRescanFolder.PerformClick()
                  Assert.Equal({"Unread " & Id}, MlrSubjects(m))
                  Assert.Equal(1, MlrCache(m, Folder).Count)
