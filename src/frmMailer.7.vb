@@ -440,7 +440,7 @@ Partial Friend Class frmMailer
             If Not (nodeUnderMouse Is Nothing) Then
                 ' Files cannot be dropped on the sent items folder, but that node is still
                 ' highlighted and expanded.
-                If nodeUnderMouse.Name = SENTITEMSFOLDER Then e.Effect = DragDropEffects.None
+                If nodeUnderMouse.Name = LCase(SENTITEMSFOLDER) Then e.Effect = DragDropEffects.None
 
                 ' PROVIDE INPUT INTO WHICH FOLDER TO DROP INTO
                 nodeUnderMouse.Expand()

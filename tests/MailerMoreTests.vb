@@ -71,7 +71,8 @@ Public Class MailerMoreTests
     End Sub
 
     ' Job 37: dropping a listed message on another folder's node moves the file there (unread stays
-    ' unread), takes it out of the source list and moves the unread count with it.
+    ' unread), takes it out of the source list and moves the unread count with it; a drag over Sent
+    ' Items is refused (issue 14).
     <Fact>
     Public Sub DroppingAMessageOnAFolderMovesIt()
         Dim Id = MlrId()
@@ -80,11 +81,17 @@ Public Class MailerMoreTests
         Dim m = MlrMailer()
         MlrShow(m, Source)
         OnUi(Sub()
-                 Dim Target = MlrNode(m, Dest)
-                 Target.EnsureVisible()
-                 Dim Where = m.TreeView1.PointToScreen(New Drawing.Point(Target.Bounds.X + 2, Target.Bounds.Y + 2))
                  Dim Data As New DataObject(DataFormats.FileDrop, New String() {CStr(MlrRow(m, "Move " & Id).Tag)})
-                 MlrRaise(m.TreeView1, "OnDragDrop", New DragEventArgs(Data, 0, Where.X, Where.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+                 Dim Over = Function(Folder As String)
+                                Dim Target = MlrNode(m, Folder)
+                                Target.EnsureVisible()
+                                Dim Where = m.TreeView1.PointToScreen(New Drawing.Point(Target.Bounds.X + 2, Target.Bounds.Y + 2))
+                                Return New DragEventArgs(Data, 0, Where.X, Where.Y, DragDropEffects.Copy, DragDropEffects.Copy)
+                            End Function
+                 Dim ToSent = Over(SENTITEMSFOLDER)
+                 MlrRaise(m.TreeView1, "OnDragOver", ToSent)
+                 Assert.Equal(DragDropEffects.None, ToSent.Effect)
+                 MlrRaise(m.TreeView1, "OnDragDrop", Over(Dest))
                  Assert.Empty(Directory.GetFiles(Source, "*.eml"))
                  Dim Moved = MlrFilesWith(Dest, "Move " & Id).Single()
                  Assert.False(ReadMessageHeader(Moved).Read)
