@@ -229,7 +229,11 @@ Public Class MailerTests
             WaitFor(Function() MlrSubjects(m).SequenceEqual({"Work " & Id}))
             OnUi(Sub() m.cmbTags.Text = "")
             WaitFor(Function() m.ListView1.Items.Count = 3)
-            OnUi(Sub() m.txtSearchString.Text = "zebra " & Id)
+            ' The search box is wide enough to be clicked (issue 14).
+            OnUi(Sub()
+                     Assert.True(m.txtSearchString.Width > 20)
+                     m.txtSearchString.Text = "zebra " & Id
+                 End Sub)
             WaitFor(Function() MlrSubjects(m).SequenceEqual({"Zebra " & Id}))
             OnUi(Sub() m.tsmClearFilter.PerformClick())
             WaitFor(Function() m.ListView1.Items.Count = 3)
