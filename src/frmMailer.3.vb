@@ -96,6 +96,7 @@ ErrHandler:
         End If
 
         'Perform the sort with these new sort options.
+        ListServerMail.ListViewItemSorter = lvwServerSorter
         ListServerMail.Sort()
     End Sub
 

@@ -101,8 +101,9 @@ Public Class MailerMoreTests
              End Sub)
     End Sub
 
-    ' Jobs 40/41: the mailer's Scan runs the scanner's check and fills the mailer's server list;
-    ' "Download copy to Inbox" on a server row saves that message in the Inbox.
+    ' Jobs 40/41: the mailer's Scan runs the scanner's check and fills the mailer's server list,
+    ' which sorts by a clicked column; "Download copy to Inbox" on a server row saves that message
+    ' in the Inbox.
     <Fact>
     Public Sub ScanFillsTheServerListAndACopyGoesToTheInbox()
         Dim Id = MlrId()
@@ -110,9 +111,20 @@ Public Class MailerMoreTests
         ProgramFixture.Deliver(ProgramFixture.Mail("Srv <srv@localhost>", "OnServer " & Id, "body " & Id))
         Dim m = MlrMailer()
         Dim Row As Func(Of ListViewItem) = Function() m.ListServerMail.Items.Cast(Of ListViewItem).FirstOrDefault(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains("OnServer " & Id)))
+        ProgramFixture.Deliver(ProgramFixture.Mail("Srv <srv@localhost>", "AlsoOnServer " & Id, "body"))
         OnUi(Sub() m.cmdScan.PerformClick())
         WaitFor(Function() Row() IsNot Nothing, 60)
         Pump(500)
+        ' Two clicks on the Subject column's header sort the rows one way, then the other (issue 14).
+        Dim Subjects = Function() String.Join(",", m.ListServerMail.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).Where(Function(s) s.Contains(Id)))
+        Dim Orders As New List(Of String)
+        For Click = 1 To 2
+            OnUi(Sub()
+                     MlrRaise(m.ListServerMail, "OnColumnClick", New ColumnClickEventArgs(3))
+                     Orders.Add(Subjects())
+                 End Sub)
+        Next
+        Assert.Equal({"AlsoOnServer " & Id & ",OnServer " & Id, "OnServer " & Id & ",AlsoOnServer " & Id}, Orders)
         OnUi(Sub()
                  For Each i As ListViewItem In m.ListServerMail.Items
                      i.Selected = False
