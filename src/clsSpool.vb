@@ -656,7 +656,7 @@ ErrHandler:
 			Dim outStr As String
 			Dim size As Integer
 
-			fs = New FileStream(strFile, FileMode.Open, FileAccess.Read, FileShare.Read)
+			fs = New FileStream(SJMail.modCasePath.CaseTolerantPath(strFile), FileMode.Open, FileAccess.Read, FileShare.Read)
 			r = New BinaryReader(fs)
 
 			size = r.Read(buf, 0, 11400)

@@ -299,6 +299,8 @@ ErrHandler:
 		
 		ShowOrHideAttachmentPanel(PanelReply)
 		
+		' A message with no valid account ID is forwarded from the first active account.
+		If cMessage.FromAccountID <= 0 Then cMessage.FromAccountID = cAccounts.FirstActiveID
 		' FindStringExact returns -1 when no account title matches. That leaves nothing selected,
 		' and ctxSend_Click then stops at its account check.
 		cmbFrom.SelectedIndex = cmbFrom.FindStringExact(cAccounts.Account(cMessage.FromAccountID).Title)

@@ -136,7 +136,7 @@ Public Class MailerMoreTests
     End Sub
 
     ' Jobs 43/44: "Reply With" spools a canned reply at once and marks the original read and replied;
-    ' "Forward Inline" quotes the original, "Forward as Attachment" attaches its file.
+    ' "Forward Inline" quotes the original, "Forward as Attachment" attaches its file and spools it.
     <Fact>
     Public Sub CannedReplyAndForwards()
         Dim Id = MlrId()
@@ -153,6 +153,7 @@ Public Class MailerMoreTests
                  Assert.True(Orig.Replied)
 
                  Dim Before = Application.OpenForms.OfType(Of frmEmail).Where(Function(f) f.Visible).ToList()
+                 MlrClick(m, "Thanks " & Id)
                  m.ctxForwardInline.PerformClick()
                  m.ctxForwardAsAttachment.PerformClick()
                  Dim Fw = Application.OpenForms.OfType(Of frmEmail).Where(Function(f) f.Visible AndAlso Not Before.Contains(f)).ToList()
@@ -160,10 +161,17 @@ Public Class MailerMoreTests
                  Assert.Contains("Original Subject: Thanks " & Id, Fw(0).TB1.Text)
                  Assert.Contains("donated " & Id, Fw(0).TB1.Text)
                  Assert.Contains("m1.eml", String.Join(" ", Fw(1).lstAttach.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & CStr(i.Tag))))
+                 ' Both are from the first active account, and the attached file is spooled (issue 14).
+                 Assert.All(Fw, Sub(f) Assert.Equal(cAccounts.Account(cAccounts.FirstActiveID).Title, f.cmbFrom.Text))
+                 Fw(1).txtTo.Text = "bob@localhost"
+                 Fw(1).txtSubject.Text = "Fwd " & Id
+                 Fw(1).ctxSend.PerformClick()
                  Fw.ForEach(Sub(f) f.Hide())
              End Sub)
         Dim Spooled = MlrFilesWith(OUTBOXFOLDER, "Subject: Re: Thanks " & Id).Single()
         Assert.Contains(Canned.Substring(0, 8), File.ReadAllText(Spooled))
+        Dim Fwd = ReadFullMessage(MlrFilesWith(OUTBOXFOLDER, "Subject: Fwd " & Id).Single())
+        Assert.Contains(Enumerable.Range(1, Fwd.MimePartCount), Function(i) Fwd.MimePart(i).Filename = "m1.eml")
     End Sub
 
     ' Job 45: "View message source" hands the message file to Notepad (the stand-in logs its text).
