@@ -71,7 +71,8 @@ Public Class MailerMoreTests
     End Sub
 
     ' Job 37: dropping a listed message on another folder's node moves the file there (unread stays
-    ' unread), takes it out of the source list and moves the unread count with it.
+    ' unread), takes it out of the source list and moves the unread count with it; a drag over Sent
+    ' Items is refused (issue 14).
     <Fact>
     Public Sub DroppingAMessageOnAFolderMovesIt()
         Dim Id = MlrId()
@@ -80,11 +81,17 @@ Public Class MailerMoreTests
         Dim m = MlrMailer()
         MlrShow(m, Source)
         OnUi(Sub()
-                 Dim Target = MlrNode(m, Dest)
-                 Target.EnsureVisible()
-                 Dim Where = m.TreeView1.PointToScreen(New Drawing.Point(Target.Bounds.X + 2, Target.Bounds.Y + 2))
                  Dim Data As New DataObject(DataFormats.FileDrop, New String() {CStr(MlrRow(m, "Move " & Id).Tag)})
-                 MlrRaise(m.TreeView1, "OnDragDrop", New DragEventArgs(Data, 0, Where.X, Where.Y, DragDropEffects.Copy, DragDropEffects.Copy))
+                 Dim Over = Function(Folder As String)
+                                Dim Target = MlrNode(m, Folder)
+                                Target.EnsureVisible()
+                                Dim Where = m.TreeView1.PointToScreen(New Drawing.Point(Target.Bounds.X + 2, Target.Bounds.Y + 2))
+                                Return New DragEventArgs(Data, 0, Where.X, Where.Y, DragDropEffects.Copy, DragDropEffects.Copy)
+                            End Function
+                 Dim ToSent = Over(SENTITEMSFOLDER)
+                 MlrRaise(m.TreeView1, "OnDragOver", ToSent)
+                 Assert.Equal(DragDropEffects.None, ToSent.Effect)
+                 MlrRaise(m.TreeView1, "OnDragDrop", Over(Dest))
                  Assert.Empty(Directory.GetFiles(Source, "*.eml"))
                  Dim Moved = MlrFilesWith(Dest, "Move " & Id).Single()
                  Assert.False(ReadMessageHeader(Moved).Read)
@@ -94,8 +101,9 @@ Public Class MailerMoreTests
              End Sub)
     End Sub
 
-    ' Jobs 40/41: the mailer's Scan runs the scanner's check and fills the mailer's server list;
-    ' "Download copy to Inbox" on a server row saves that message in the Inbox.
+    ' Jobs 40/41: the mailer's Scan runs the scanner's check and fills the mailer's server list,
+    ' which sorts by a clicked column; "Download copy to Inbox" on a server row saves that message
+    ' in the Inbox.
     <Fact>
     Public Sub ScanFillsTheServerListAndACopyGoesToTheInbox()
         Dim Id = MlrId()
@@ -103,9 +111,20 @@ Public Class MailerMoreTests
         ProgramFixture.Deliver(ProgramFixture.Mail("Srv <srv@localhost>", "OnServer " & Id, "body " & Id))
         Dim m = MlrMailer()
         Dim Row As Func(Of ListViewItem) = Function() m.ListServerMail.Items.Cast(Of ListViewItem).FirstOrDefault(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains("OnServer " & Id)))
+        ProgramFixture.Deliver(ProgramFixture.Mail("Srv <srv@localhost>", "AlsoOnServer " & Id, "body"))
         OnUi(Sub() m.cmdScan.PerformClick())
         WaitFor(Function() Row() IsNot Nothing, 60)
         Pump(500)
+        ' Two clicks on the Subject column's header sort the rows one way, then the other (issue 14).
+        Dim Subjects = Function() String.Join(",", m.ListServerMail.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).Where(Function(s) s.Contains(Id)))
+        Dim Orders As New List(Of String)
+        For Click = 1 To 2
+            OnUi(Sub()
+                     MlrRaise(m.ListServerMail, "OnColumnClick", New ColumnClickEventArgs(3))
+                     Orders.Add(Subjects())
+                 End Sub)
+        Next
+        Assert.Equal({"AlsoOnServer " & Id & ",OnServer " & Id, "OnServer " & Id & ",AlsoOnServer " & Id}, Orders)
         OnUi(Sub()
                  For Each i As ListViewItem In m.ListServerMail.Items
                      i.Selected = False
@@ -117,7 +136,7 @@ Public Class MailerMoreTests
     End Sub
 
     ' Jobs 43/44: "Reply With" spools a canned reply at once and marks the original read and replied;
-    ' "Forward Inline" quotes the original, "Forward as Attachment" attaches its file.
+    ' "Forward Inline" quotes the original, "Forward as Attachment" attaches its file and spools it.
     <Fact>
     Public Sub CannedReplyAndForwards()
         Dim Id = MlrId()
@@ -134,6 +153,7 @@ Public Class MailerMoreTests
                  Assert.True(Orig.Replied)
 
                  Dim Before = Application.OpenForms.OfType(Of frmEmail).Where(Function(f) f.Visible).ToList()
+                 MlrClick(m, "Thanks " & Id)
                  m.ctxForwardInline.PerformClick()
                  m.ctxForwardAsAttachment.PerformClick()
                  Dim Fw = Application.OpenForms.OfType(Of frmEmail).Where(Function(f) f.Visible AndAlso Not Before.Contains(f)).ToList()
@@ -141,10 +161,17 @@ Public Class MailerMoreTests
                  Assert.Contains("Original Subject: Thanks " & Id, Fw(0).TB1.Text)
                  Assert.Contains("donated " & Id, Fw(0).TB1.Text)
                  Assert.Contains("m1.eml", String.Join(" ", Fw(1).lstAttach.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & CStr(i.Tag))))
+                 ' Both are from the first active account, and the attached file is spooled (issue 14).
+                 Assert.All(Fw, Sub(f) Assert.Equal(cAccounts.Account(cAccounts.FirstActiveID).Title, f.cmbFrom.Text))
+                 Fw(1).txtTo.Text = "bob@localhost"
+                 Fw(1).txtSubject.Text = "Fwd " & Id
+                 Fw(1).ctxSend.PerformClick()
                  Fw.ForEach(Sub(f) f.Hide())
              End Sub)
         Dim Spooled = MlrFilesWith(OUTBOXFOLDER, "Subject: Re: Thanks " & Id).Single()
         Assert.Contains(Canned.Substring(0, 8), File.ReadAllText(Spooled))
+        Dim Fwd = ReadFullMessage(MlrFilesWith(OUTBOXFOLDER, "Subject: Fwd " & Id).Single())
+        Assert.Contains(Enumerable.Range(1, Fwd.MimePartCount), Function(i) Fwd.MimePart(i).Filename = "m1.eml")
     End Sub
 
     ' Job 45: "View message source" hands the message file to Notepad (the stand-in logs its text).
