@@ -3,7 +3,8 @@ Option Explicit On
 
 ''' <summary>
 ''' The program's dialogs end by hiding themselves. Under Mono a modal form that ends that way leaves
-''' every other form disabled, so once no modal form is showing they are enabled again.
+''' every other form disabled, so the topmost modal form still showing (or, with none, every form)
+''' is enabled again.
 ''' </summary>
 Module modDialogs
 
@@ -15,9 +16,9 @@ Module modDialogs
             ' A form opened or closed on another thread (a worker's MsgBox) meanwhile: next idle.
             Exit Sub
         End Try
-        If OpenForms.Any(Function(f) f.Modal AndAlso f.Visible) Then Exit Sub
+        Dim Top As Form = OpenForms.LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
         For Each f As Form In OpenForms
-            If Not f.Enabled Then f.Enabled = True
+            If Not f.Enabled AndAlso (Top Is Nothing OrElse f Is Top) Then f.Enabled = True
         Next
     End Sub
 

@@ -15,7 +15,8 @@ Public Class ContactsTests
         Next
     End Sub
 
-    ''' <summary>Opens the contacts window from the scanner and runs Steps in it, then closes it (Exit).</summary>
+    ''' <summary>Opens the contacts window from the scanner and runs Steps in it, then closes it by its X
+    ''' once the UI is idle (as before a user's click); a window still locked then fails the test.</summary>
     Private Shared Sub InContactsWindow(ByVal Steps As Action(Of frmContacts), Optional ByVal Contact As Action(Of frmContact) = Nothing)
         Dim Busy As Boolean, Failure As Exception = Nothing
         Answer(Of frmContacts)(Sub(v)
@@ -25,20 +26,17 @@ Public Class ContactsTests
                                        Steps(v)
                                    Catch ex As Exception
                                        Failure = ex
-                                   Finally
-                                       v.Close() ' the window's X: FormClosing hides it as Exit does
-                                       ' Mono leaves this window disabled after the nested contact dialog, and then Hide doesn't end ShowDialog.
-                                       If v.Visible Then v.DialogResult = DialogResult.Cancel
-                                       v.Enabled = True
-                                       Busy = False
                                    End Try
+                                   ' Its X (FormClosing hides it as Exit does).
+                                   WhenIdle(v, AddressOf v.Close, Sub() Failure = If(Failure, New Exception("contacts window left locked")))
                                End Sub)
         CmpWithYes(Sub() ProgramFixture.Main.tsbContacts.PerformClick(), Sub(f) If TypeOf f Is frmContact Then Contact(DirectCast(f, frmContact)))
         If Failure IsNot Nothing Then Throw New Exception(Failure.ToString, Failure)
     End Sub
 
     ' Job 72: Add, Edit (a new e-mail changes the key), tag filter, Delete; each change is saved
-    ' and a fresh load finds the contact by ContactExists (issue 6).
+    ' and a fresh load finds the contact by ContactExists (issue 6); the window is usable after the
+    ' contact editor (issue 16).
     <Fact>
     Public Sub AddEditFilterDeleteAndReload()
         Dim Id = Guid.NewGuid.ToString("N").Substring(0, 8)

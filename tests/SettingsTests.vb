@@ -94,8 +94,8 @@ Friend Module CfgUi
 
     ''' <summary>Clicks a button as a user does: its tab is brought to the front first (a hidden
     ''' button ignores PerformClick).</summary>
-    ''' <summary>Mono leaves a window disabled after a modal dialog it opened was closed by Hide
-    ''' (told to the lead), so the window is enabled again first, as a user would find it on Windows.</summary>
+    ''' <summary>A window that opened a dialog is enabled again when the UI is next idle (modDialogs),
+    ''' and these steps run straight on, so the window is enabled first, as a user would find it.</summary>
     Public Sub CfgClick(ByVal b As Button)
         Dim c As Control = b
         Do While c IsNot Nothing
@@ -104,6 +104,12 @@ Friend Module CfgUi
             c = c.Parent
         Loop
         b.PerformClick()
+    End Sub
+
+    ''' <summary>Clicks b once the UI is idle, as a user does after a dialog; its window still locked then
+    ''' fails the test.</summary>
+    Public Sub CfgClickWhenIdle(ByVal b As Button)
+        WhenIdle(b.FindForm, AddressOf b.PerformClick, Sub() Failure = If(Failure, New Exception(b.FindForm.Name & " left locked")))
     End Sub
 
     Public Sub CfgClick(ByVal f As Form, ByVal Item As ToolStripItem)
@@ -159,13 +165,20 @@ Public Class SettingsTests
     End Sub
 
     ' Job 65: servers added through frmEditServer are listed and stored; a cancelled edit adds
-    ' nothing; deleting a server gives the accounts on it the ID -1.
+    ' nothing; the window is usable again after the editor (issue 16); deleting a server gives the
+    ' accounts on it the ID -1.
     <Fact>
     Public Sub ServersAreAddedAndDeletedAndTheirAccountsLetGo()
         Dim Pop = CfgUnique(), Smtp = CfgUnique(), Acc = CfgUnique()
         Dim PopListed, SmtpListed, CancelAdded As Boolean, AccPop As Integer = 0, PopGone As Boolean
         CfgModal(Of frmSettings)(Sub() CfgScanner.tsbSettings.PerformButtonClick(),
             Sub(f)
+                Answer(Of frmEditServer)(Sub(e)
+                                             e.txtTitle.Text = "cancelled " & Pop
+                                             e.cmdCancel.PerformClick()
+                                         End Sub)
+                CfgClick(f.cmdAddPOP3)
+                CancelAdded = POP3Servers.Any(Function(s) s.Title = "cancelled " & Pop)
                 Dim Titles As New Queue(Of String)({Pop, Smtp})
                 Answer(Of frmEditServer)(Sub(e)
                                              If Titles.Count = 0 Then Exit Sub
@@ -178,13 +191,7 @@ Public Class SettingsTests
                 CfgClick(f.cmdAddSMTP)
                 PopListed = Row(f.ListPOP3, Pop) IsNot Nothing AndAlso POP3Servers.Any(Function(s) s.Title = Pop AndAlso s.Port = 1)
                 SmtpListed = Row(f.ListSMTP, Smtp) IsNot Nothing AndAlso SMTPServers.Any(Function(s) s.Title = Smtp)
-                Answer(Of frmEditServer)(Sub(e)
-                                             e.txtTitle.Text = "cancelled " & Pop
-                                             e.cmdCancel.PerformClick()
-                                         End Sub)
-                CfgClick(f.cmdAddPOP3)
-                CancelAdded = POP3Servers.Any(Function(s) s.Title = "cancelled " & Pop)
-                CfgClick(f.cmdCancel)
+                CfgClickWhenIdle(f.cmdCancel)
             End Sub)
         ' An account on the new POP3 server, then the server deleted.
         CfgModal(Of frmSettings)(Sub() CfgScanner.tsbSettings.PerformButtonClick(),
@@ -294,7 +301,7 @@ Public Class SettingsTests
     End Sub
 
     ' Job 67: "Edit Default Signature" opens the signature editor on S\sig.txt; its Save writes the
-    ' file and the settings window shows the new text.
+    ' file and the settings window shows the new text, and is usable again (issue 16).
     <Fact>
     Public Sub EditDefaultSignatureWritesSigTxt()
         Dim Sig = CfgUnique(), Shown = "", Edited = ""
@@ -309,7 +316,7 @@ Public Class SettingsTests
                                   End Sub)
                 CfgClick(f.cmdEditSignature)
                 Shown = f.txtSig.Text
-                CfgClick(f.cmdCancel)
+                CfgClickWhenIdle(f.cmdCancel)
             End Sub)
         Assert.Equal(Path.Combine(SETTINGSFOLDER, "sig.txt"), Edited)
         Assert.Equal(Sig, Shown)

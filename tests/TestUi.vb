@@ -73,6 +73,18 @@ Public Module TestUi
         Return CStr(fi.GetValue(f))
     End Function
 
+    ''' <summary>Runs Action once the UI is idle, as a user's click comes after a dialog ends; f still
+    ''' locked (disabled) then is reported to Locked, and unlocked only so that the test can end.</summary>
+    Public Sub WhenIdle(ByVal f As Form, ByVal Action As Action, ByVal Locked As Action)
+        Dim Run As EventHandler = Nothing
+        Run = Sub()
+                  RemoveHandler Application.Idle, Run
+                  If Not f.Enabled Then Locked() : f.Enabled = True
+                  Action()
+              End Sub
+        AddHandler Application.Idle, Run
+    End Sub
+
     ''' <summary>Lets the UI thread run its queued work (timers, invokes) for the given time.</summary>
     Public Sub Pump(ByVal Milliseconds As Integer)
         Dim Until = Now.AddMilliseconds(Milliseconds)
