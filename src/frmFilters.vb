@@ -1329,7 +1329,7 @@ PROC_ERR:
     Public Sub ShowFilter(ByVal FilterName As String)
         Try
             If Me.ListView1.Items.ContainsKey(FilterName) Then
-                Me.ListView1.FocusedItem = Me.ListView1.Items(FilterName)
+                Me.ListView1.Items(FilterName).Focused = True
                 Me.ListView1.FocusedItem.EnsureVisible()
                 Me.ListView1.Items(Me.ListView1.Items.Count - 1).EnsureVisible() 'scroll to end
                 Me.ListView1.FocusedItem.Selected = True

@@ -65,6 +65,24 @@ Public Class FilterTests
         Assert.DoesNotContain(Name, Names(RulesFile))
     End Sub
 
+    ' Job 68 (issue 16): "Edit Filter '<name>'" on a scanned message opens the editor on that filter.
+    <Fact>
+    Public Sub EditThisFilterFromTheScannerShowsIt()
+        Dim T = ScanMarker(), Shown = ""
+        Using New ScanRule("Drop " & T, "drop" & T)
+            ProgramFixture.ClearServers()
+            ProgramFixture.Deliver(ProgramFixture.Mail("r@r" & T & ".example", "drop" & T, "buy"))
+            ScanRun(Sub() ScanMain.tsbScan.PerformButtonClick())
+            ScanSelect(T)
+            CfgModal(Of frmFilters)(Sub() ScanMain.ctxEditThisFilter.PerformClick(),
+                Sub(f)
+                    Shown = f.txtFilterName.Text & "|" & String.Join(",", f.ListView1.SelectedItems.Cast(Of ListViewItem).Select(Function(i) i.Text))
+                    CfgClick(f, f.ExitToolStripMenuItem)
+                End Sub)
+        End Using
+        Assert.Equal("Drop " & T & "|Drop " & T, Shown)
+    End Sub
+
     ' Job 68: reorder (Top/Bottom) is saved at once; Duplicate saves a copy; Find/Next walk the
     ' matching names; a changed rule field (issue 9) counts as an unsaved change.
     <Fact>
