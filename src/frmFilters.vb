@@ -610,6 +610,7 @@ PROC_ERR:
             MergeFilters(TmpColl, colFilters)
 
             SaveFilters(Me.FilterFile)
+            RefreshFilterList()
 
             cSubs.NormalMouse()
         End If

@@ -123,7 +123,7 @@ Public Class FilterTests
     End Sub
 
     ' Job 69: File > Export writes the set to the chosen file; File > Import merges only the
-    ' filters whose names are new and saves the set.
+    ' filters whose names are new, saves the set and lists it (issue 16).
     <Fact>
     Public Sub FiltersAreExportedAndImportedWithoutDuplicates()
         Dim Old = CfgUnique(), [New] = CfgUnique()
@@ -149,6 +149,7 @@ Public Class FilterTests
             Assert.Equal(1, Saved.Where(Function(n) n = [New]).Count)
             Dim Lines = File.ReadAllLines(RulesFile)
             Assert.Equal("FilterComparison, !cnt", Lines(Array.IndexOf(Lines, "Filtername, " & [New]) + 2))
+            OnUi(Sub() Assert.True(f.ListView1.Items.ContainsKey([New]), "imported filter not listed"))
         Finally
             OnUi(Sub()
                      f.ReloadFilters(False)
