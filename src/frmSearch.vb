@@ -601,7 +601,7 @@ ErrorHandler:
         TotMsg = 0
         CurMsg = 0
 
-        DoCacheSearch(cmbHidden.SelectedItem.ToString)
+        DoCacheSearch(cmbHidden.Items(cmbFolders.SelectedIndex).ToString)
         SearchEnded()
 
 ResumeHere:

@@ -18,7 +18,8 @@ Public Class SearchTests
     End Function
 
     ' Job 74: From, body keywords (all must match), size and the sub-folder switch select the
-    ' results; a second search (read from the folder caches) gives the same answers.
+    ' results; a second search (read from the folder caches) gives the same answers; the folder
+    ' chosen in the box is the one searched (issue 16).
     <Fact>
     Public Sub SearchByCriteriaAndSubfolders()
         Dim Id = "S" & Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -45,6 +46,10 @@ Public Class SearchTests
                      s.cmdSearch.PerformClick()
                      Assert.Equal({"plum"}, Found(s))
                  Next
+                 s.cmbFolders.SelectedIndex = 1 ' the sub-folder, as the user picks it
+                 s.txtKB.Text = "" : s.chkSubfolders.Checked = False
+                 s.cmdSearch.PerformClick()
+                 Assert.Equal({"plum"}, Found(s))
                  s.Close()
              End Sub)
     End Sub
