@@ -14,6 +14,16 @@ Public Class ArchiveTests
         Return Col.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
     End Function
 
+    ''' <summary>Shows the mailer's folder whose node name ends with Folder and waits until its list holds Text.</summary>
+    Private Shared Sub WaitListed(ByVal m As frmMailer, ByVal Folder As String, ByVal Text As String)
+        OnUi(Sub()
+                 Dim Node = Nodes(m.TreeView1.Nodes).FirstOrDefault(Function(n) n.Name.TrimEnd("\"c, "/"c).EndsWith(Folder))
+                 Assert.NotNull(Node)
+                 m.TreeView1.SelectedNode = Node
+             End Sub)
+        WaitFor(Function() m.ListView1.Items.Cast(Of ListViewItem).Any(Function(li) li.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains(Text))))
+    End Sub
+
     ' Job 75: "Archive Now" moves read mail received before the cut-off into Archive\Y<yyyy>\<yyyy>M<MM>
     ' (sent mail into "… Sent Items"); unread mail stays.
     <Fact>
@@ -42,7 +52,8 @@ Public Class ArchiveTests
     End Sub
 
     ' Job 76: "Zip Now" packs each month folder of the chosen year into <month>.zip and erases the
-    ' loose files; a second run adds new files to the zip; the zipped mail stays readable.
+    ' loose files; a second run adds new files to the zip; the zipped mail stays readable and the
+    ' mailer lists it (issue 16).
     <Fact>
     Public Sub ZipPacksAYearsMonthsAndTheMailStaysReadable()
         Dim Id = CfgUnique(), Month = Path.Combine(ARCHIVEFOLDER, "Y2014", "2014M05")
@@ -73,6 +84,7 @@ Public Class ArchiveTests
             Assert.NotNull(Msg)
             Assert.Equal(Id & Pair.Substring(1), Msg.Subject)
         Next
+        WaitListed(m, "2014m05", Id & " two")
     End Sub
 
     ' Job 77 (and issue 9): "Import mail" copies the unread .eml files of the source folder and its
@@ -97,11 +109,6 @@ Public Class ArchiveTests
         Assert.True(File.Exists(Path.Combine(Imported, Id & "a.eml")), "unread mail imported")
         Assert.True(File.Exists(Path.Combine(Imported, Id & "c.eml")), "subfolder mail imported")
         Assert.False(File.Exists(Path.Combine(Imported, Id & "b.eml")), "read mail imported")
-        OnUi(Sub()
-                 Dim Node = Nodes(m.TreeView1.Nodes).FirstOrDefault(Function(n) n.Name.TrimEnd("\"c, "/"c).EndsWith("imported"))
-                 Assert.NotNull(Node)
-                 m.TreeView1.SelectedNode = Node
-             End Sub)
-        WaitFor(Function() m.ListView1.Items.Cast(Of ListViewItem).Any(Function(li) li.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains(Id & " c"))))
+        WaitListed(m, "imported", Id & " c")
     End Sub
 End Class

@@ -12,7 +12,7 @@ Namespace SJZip
         Public Function OpenZipForRead(ByVal ZipFile As String) As Boolean
             Try
                 CloseZip()
-                ZipIn = New ZipInputStream(IO.File.OpenRead(ZipFile))
+                ZipIn = New ZipInputStream(IO.File.OpenRead(SJVars.clsFile.Resolve(ZipFile)))
                 Return True
             Catch ex As Exception
                 SJVars.clsShared.cLog.AddAction("SJZip.clsStream: cannot open " & ZipFile & ": " & ex.Message, Reflection.MethodBase.GetCurrentMethod())
