@@ -396,10 +396,12 @@ Namespace Global.SJMail
             End Set
         End Property
 
-        ''' <summary>When the program received the message, "yyyy-MM-dd HH:mm:ss"; "" when unknown.</summary>
+        ''' <summary>When the program received the message, "yyyy-MM-dd HH:mm:ss"; without that header,
+        ''' the date the message carries (SendDate); "" when it has neither.</summary>
         Public Property ReceiveDate() As String
             Get
-                Return RawHeader(yMail2.modConst.YMAILRCVDATEHEADER)
+                Dim Received As String = RawHeader(yMail2.modConst.YMAILRCVDATEHEADER)
+                Return If(Received <> "", Received, SendDate)
             End Get
             Set(ByVal Value As String)
                 SetHeader(yMail2.modConst.YMAILRCVDATEHEADER, Value)
