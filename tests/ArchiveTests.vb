@@ -14,13 +14,24 @@ Public Class ArchiveTests
         Return Col.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
     End Function
 
+    ''' <summary>Shows the mailer's folder whose node name ends with Folder and waits until its list holds Text.</summary>
+    Private Shared Sub WaitListed(ByVal m As frmMailer, ByVal Folder As String, ByVal Text As String)
+        OnUi(Sub()
+                 Dim Node = Nodes(m.TreeView1.Nodes).FirstOrDefault(Function(n) n.Name.TrimEnd("\"c, "/"c).EndsWith(Folder))
+                 Assert.NotNull(Node)
+                 m.TreeView1.SelectedNode = Node
+             End Sub)
+        WaitFor(Function() m.ListView1.Items.Cast(Of ListViewItem).Any(Function(li) li.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains(Text))))
+    End Sub
+
     ' Job 75: "Archive Now" moves read mail received before the cut-off into Archive\Y<yyyy>\<yyyy>M<MM>
-    ' (sent mail into "… Sent Items"); unread mail stays.
+    ' (sent mail into "… Sent Items"; mail without a receive date by its Date, issue 16); unread mail stays.
     <Fact>
     Public Sub ArchiveMovesOldReadMailIntoDatedFolders()
         Dim Id = CfgUnique()
         File.WriteAllText(Path.Combine(INBOXFOLDER, Id & "r.eml"), Stored(Id & " read", True, "2015-03-10 10:00:00"))
         File.WriteAllText(Path.Combine(INBOXFOLDER, Id & "u.eml"), Stored(Id & " unread", False, "2015-03-10 10:00:00"))
+        File.WriteAllText(Path.Combine(INBOXFOLDER, Id & "d.eml"), Stored(Id & " undated", True, "").Replace("Mon, 14 Dec 2026", "Tue, 10 Mar 2015"))
         File.WriteAllText(Path.Combine(SENTITEMSFOLDER, Id & "s.eml"), Stored(Id & " sent", True, "2015-04-02 10:00:00"))
         Dim m = CfgMailer(), n0 = Messages.Count
         CfgModal(Of frmArchive)(Sub() m.tsmArchiveMail.PerformClick(),
@@ -34,6 +45,7 @@ Public Class ArchiveTests
         Dim Y = Path.Combine(ARCHIVEFOLDER, "Y2015")
         ' (The archived name gets a time stamp from GetUnusedFilename.)
         Assert.True(Directory.GetFiles(Path.Combine(Y, "2015M03"), Id & "r*.eml").Any, "read inbox mail archived")
+        Assert.True(Directory.GetFiles(Path.Combine(Y, "2015M03"), Id & "d*.eml").Any, "mail without a receive date archived by its Date")
         Assert.True(Directory.GetFiles(Path.Combine(Y, "2015M04 Sent Items"), Id & "s*.eml").Any, "sent mail archived")
         Assert.False(File.Exists(Path.Combine(INBOXFOLDER, Id & "r.eml")))
         Assert.True(File.Exists(Path.Combine(INBOXFOLDER, Id & "u.eml")), "unread mail kept")
@@ -42,7 +54,8 @@ Public Class ArchiveTests
     End Sub
 
     ' Job 76: "Zip Now" packs each month folder of the chosen year into <month>.zip and erases the
-    ' loose files; a second run adds new files to the zip; the zipped mail stays readable.
+    ' loose files; a second run adds new files to the zip; the zipped mail stays readable and the
+    ' mailer lists it (issue 16).
     <Fact>
     Public Sub ZipPacksAYearsMonthsAndTheMailStaysReadable()
         Dim Id = CfgUnique(), Month = Path.Combine(ARCHIVEFOLDER, "Y2014", "2014M05")
@@ -73,6 +86,7 @@ Public Class ArchiveTests
             Assert.NotNull(Msg)
             Assert.Equal(Id & Pair.Substring(1), Msg.Subject)
         Next
+        WaitListed(m, "2014m05", Id & " two")
     End Sub
 
     ' Job 77 (and issue 9): "Import mail" copies the unread .eml files of the source folder and its
@@ -97,11 +111,6 @@ Public Class ArchiveTests
         Assert.True(File.Exists(Path.Combine(Imported, Id & "a.eml")), "unread mail imported")
         Assert.True(File.Exists(Path.Combine(Imported, Id & "c.eml")), "subfolder mail imported")
         Assert.False(File.Exists(Path.Combine(Imported, Id & "b.eml")), "read mail imported")
-        OnUi(Sub()
-                 Dim Node = Nodes(m.TreeView1.Nodes).FirstOrDefault(Function(n) n.Name.TrimEnd("\"c, "/"c).EndsWith("imported"))
-                 Assert.NotNull(Node)
-                 m.TreeView1.SelectedNode = Node
-             End Sub)
-        WaitFor(Function() m.ListView1.Items.Cast(Of ListViewItem).Any(Function(li) li.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains(Id & " c"))))
+        WaitListed(m, "imported", Id & " c")
     End Sub
 End Class
