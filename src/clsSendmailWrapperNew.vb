@@ -83,6 +83,7 @@ Friend Class clsSendmailWrapperNew
             cSpool.Recipient = ExtractEmail(cMessage.To_Email)
             cSpool.RecipientDisplayName = ExtractName(cMessage.To_Email)
             cSpool.Subject = cMessage.Subject
+            cSpool.InReplyTo = cMessage.InReplyTo
             cSpool.Message = cMessage.MessageBody
             SplitCC(cMessage.CC, strRecipients, strDisplayNames)
             cSpool.CcRecipient = strRecipients

@@ -218,6 +218,9 @@ ErrHandler:
 		' A line break left as CR LF would come out as CR "> " LF, putting the prefix on the wrong
 		' side of the LF. This folds it back to CR "> ".
 		cMessage.MessageBody = Replace(cMessage.MessageBody, vbCr & "> " & vbLf, vbCr & "> ")
+		' Each CR then becomes an LF: Mono's RichTextBox breaks no line on a lone CR, and Send
+		' turns each LF into CR LF.
+		cMessage.MessageBody = Replace(cMessage.MessageBody, vbCr, vbLf)
 		cMessage.MessageBody = cMessage.MessageBody & vbCr & vbLf & vbCr & vbLf
 		iLength = Len(cMessage.MessageBody) - 1
 		

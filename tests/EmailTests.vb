@@ -107,12 +107,16 @@ End Module
 Public Class EmailTests
 
     ' Job 55: a stored message opens read-only in its own window; Reply (button) turns the same
-    ' window into a composer to the Reply-To address, quoting the body, "Re:" subject, In-Reply-To.
+    ' window into a composer to the Reply-To address, quoting the body line by line, "Re:" subject,
+    ' In-Reply-To, without the original's attachment; the sent reply carries In-Reply-To (issue 15).
     <Fact>
     Public Sub ReadMessageThenReplyFromTheReader()
+        ProgramFixture.ClearServers()
         Dim Id = Guid.NewGuid.ToString("N")
-        Dim f = CmpStoreMessage("CmpRead", ProgramFixture.Mail("Ann Smith <ann@localhost>", "Read " & Id, "first line" & vbCrLf & "second line",
-                                                         "Reply-To: replies@localhost" & vbCrLf))
+        Dim f = CmpStoreMessage("CmpRead", ProgramFixture.Mail("Ann Smith <ann@localhost>", "Read " & Id,
+                                "--B" & vbCrLf & vbCrLf & "first line" & vbCrLf & "second line" & vbCrLf & "--B" & vbCrLf &
+                                "Content-Disposition: attachment; filename=map.txt" & vbCrLf & vbCrLf & "map" & vbCrLf & "--B--",
+                                "Reply-To: replies@localhost" & vbCrLf & "Content-Type: multipart/mixed; boundary=B" & vbCrLf))
         OnUi(Sub()
                  Dim w As New frmEmail
                  w.ReadMessage(ReadFullMessage(f))
@@ -129,12 +133,20 @@ Public Class EmailTests
                  Assert.True(w.ctxSend.Visible)
                  Assert.Contains("replies@localhost", w.txtTo.Text)
                  Assert.Equal("Re: Read " & Id, w.txtSubject.Text)
-                 Assert.Contains("> first line", w.TB1.Text)
-                 Assert.Contains("> second line", w.TB1.Text)
+                 Assert.Contains("> first line", w.TB1.Lines)
+                 Assert.Contains("> second line", w.TB1.Lines)
                  Assert.Contains("Ann Smith wrote:", w.TB1.Text)
                  Assert.Equal(MsgId, w.lblInReplyTo.Text)
+                 Assert.Equal(0, w.lstAttach.Items.Count)
+                 w.ctxSend.PerformClick()
+                 Assert.False(w.Visible)
                  w.Close()
+                 ProgramFixture.Main.tsmSendOutbound.PerformClick()
              End Sub)
+        WaitFor(Function() ProgramFixture.SentToServer().Any(Function(m) m.Contains("Re: Read " & Id)))
+        Dim Sent = ProgramFixture.SentToServer().Single(Function(m) m.Contains("Re: Read " & Id))
+        Assert.Contains("In-Reply-To: " & ReadFullMessage(f).MessageID, Sent)
+        Assert.Matches("(?m)^> first line\r?\n> second line\r?$", Sent)
     End Sub
 
     ' Job 56: Print hands an HTML report with From, Subject and the body to the desktop's opener.

@@ -667,6 +667,9 @@ Namespace Global.SJMail
 
         Public Sub ClearAttachments()
             mAttachmentNames = New Collection
+            mParts.RemoveAll(Function(Part) Part.mFilename <> "" OrElse Part.mIsAttachment)
+            mHasAttachment = False
+            mAttachmentFilenames = ""
         End Sub
 
 #End Region
