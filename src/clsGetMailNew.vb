@@ -198,6 +198,7 @@ Public Class clsGetMailNew
                                     'remove on server (DeleteEmail)
                                     If DeleteSpam Then
                                         cPop3.DeleteEmail()
+                                        RaiseEvent DeletedSpam(1)
                                     Else
                                         RaiseEvent HeaderReceived(Message)
                                     End If

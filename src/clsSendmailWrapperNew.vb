@@ -369,6 +369,7 @@ Friend Class clsSendmailWrapperNew
                                 End If
                             End If
                         Next
+                        RaiseEvent Progress(mvarTotalSent, mvarTotalToSend)
                         Me.Disconnect()
                     Else
                         RaiseEvent SendError("Could not connect to server " & cServer.TitleAndUser)

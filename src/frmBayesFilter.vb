@@ -53,18 +53,19 @@ ErrHandler:
     End Sub
 
     Private Sub LoadBadHash(ByVal Filename As String)
-        ' When the file is missing the loaded flag stays False, so the next call tries again.
+        ' The loaded flag is set even when the file is missing (an empty table), so the first
+        ' training is written by RecreateWordHash.
+        BadHashLoaded = True
         If Not clsShared.cFile.FileExists(Filename) Then : Exit Sub : End If
 
         BadHash.LoadTable(Filename, 0)
-        BadHashLoaded = True
     End Sub
 
     Private Sub LoadGoodHash(ByVal Filename As String)
+        GoodHashLoaded = True
         If Not clsShared.cFile.FileExists(Filename) Then : Exit Sub : End If
 
         GoodHash.LoadTable(Filename, 0)
-        GoodHashLoaded = True
     End Sub
 
     Private Sub cmdDefaults_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdDefaults.Click

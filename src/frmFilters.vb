@@ -90,6 +90,7 @@ Public Class frmFilters
         Message.BlockedSender = False
         Message.BlockedRecip = False
         Message.Ignored = False
+        Message.Suspicious = False
 
         ' The ignore check runs before the block checks, so an ignored recipient is never marked
         ' deleted even when the sender is blocked.

@@ -463,7 +463,7 @@ PROC_ERR:
             lAccNum = CShort(ListServerMail.FocusedItem.SubItems("acctnum").Text)
 
             Dim tmpMsgNum As Short
-            tmpMsgNum = ListServerMail.FocusedItem.SubItems("msgonacct").Text()
+            tmpMsgNum = colHeaders(ClickedMessageID).MessageNumThisAcc
 
             ' All four modes are reset so that only ViewMessage is on for this retrieval.
             ViewSource = False
@@ -860,12 +860,12 @@ PROC_ERR:
 
         ListServerMail.BeginUpdate()
         ' The sorter is detached while the items are cleared. It is then reattached with the order
-        ' reset to ascending for the new results.
+        ' reset to ascending for the new results, unless the list is shown unsorted.
         ListServerMail.ListViewItemSorter = Nothing
         ListServerMail.Items.Clear()
         ListServerMail.EndUpdate()
         ListServerMail.ListViewItemSorter = lvwColumnSorter
-        lvwColumnSorter.Order = System.Windows.Forms.SortOrder.Ascending
+        If lvwColumnSorter.Order <> System.Windows.Forms.SortOrder.None Then lvwColumnSorter.Order = System.Windows.Forms.SortOrder.Ascending
         If fMailer Is Nothing = False Then
             If fMailer.Loaded Then
                 ' The mailer's list is cleared only once that form is loaded. Its sorter is left

@@ -344,7 +344,7 @@ ErrHandler:
             S = GetUnusedFilename(cMessage.Read, ROOTMESSAGEFOLDER, "temp", ".eml") ' fix for multiple source windows problem
             cMessage.Filename() = S
             cFile.WriteAsciiForced(S, cMessage.Messagetext)
-            Shell("notepad " & S, AppWinStyle.NormalFocus, False, -1)
+            Shell("notepad """ & S & """", AppWinStyle.NormalFocus, True, 5000)
             cFile.EraseFile(S)
         Else
             If ViewMessage Then

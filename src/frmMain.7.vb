@@ -539,12 +539,12 @@ ErrorHandler:
 
 
     Private Sub UnsortedToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UnsortedToolStripMenuItem.Click
-        ' The sorter is detached before the rescan so items come back in their unsorted order. It
-        ' is then reattached with no sort order, so later column clicks still work.
+        ' The sorter is detached and its order cleared before the rescan so items come back in their
+        ' unsorted order. It is then reattached with no sort order, so later column clicks still work.
         ListServerMail.ListViewItemSorter = Nothing
         ListServerMail.Sorting = System.Windows.Forms.SortOrder.None
-        RescanCachedMail()
         lvwColumnSorter.Order = Windows.Forms.SortOrder.None
+        RescanCachedMail()
         ListServerMail.ListViewItemSorter = lvwColumnSorter
     End Sub
 

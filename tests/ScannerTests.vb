@@ -194,14 +194,17 @@ Public Class ScannerTests
         End Using
     End Sub
 
-    ' Job 10: Scan Delete removes on the server only what the block list and the rules mark; the good message stays and is listed.
+    ' Job 10: Scan Delete removes on the server only what the block list and the rules mark; the good message stays and is listed;
+    ' the spam count grows by the messages deleted.
     <Fact>
     Public Sub ScanDeleteRemovesOnlyMarkedMessages()
         Dim T = ScanMarker()
         Using New ScanRule("Drop " & T, "drop" & T)
             DeliverThree(T)
             Try
+                Dim Spam = GlobalSpamCount()
                 ScanRun(Sub() ScanMain.tsbScanDel.PerformButtonClick())
+                Assert.Equal(Spam + 2, GlobalSpamCount())
                 OnUi(Sub() Assert.Equal({"good " & T}, ScanRows(T).Select(Function(i) i.SubItems(3).Text).ToArray()))
                 Dim Left = ScanOnServer()
                 Assert.Single(Left)
@@ -271,7 +274,7 @@ Public Class ScannerTests
     End Sub
 
     ' Job 13 (and issue 9): "Send all outbound mail" sends the Outbox by SMTP and moves the message to
-    ' Sent Items; the mailer's Outbox cache loses it and its Sent Items list gains it.
+    ' Sent Items; the status bar counts it; the mailer's Outbox cache loses it and its Sent Items list gains it.
     <Fact>
     Public Sub SendOutboundMovesMailToSentItems()
         Dim T = ScanMarker()
@@ -310,6 +313,7 @@ Public Class ScannerTests
         Pump(500)
         ScanRun(Sub() ScanMain.tsmSendOutbound.PerformClick())
         WaitFor(Function() ProgramFixture.SentToServer().Any(Function(s) s.Contains("Subject: out " & T)))
+        WaitFor(Function() ScanMain.tssUpload.Text = "1 message sent")
         Assert.False(File.Exists(Spooled))
         Assert.Single(ScanFilesWith(SENTITEMSFOLDER, "Subject: out " & T))
         OnUi(Sub()
@@ -340,7 +344,7 @@ Public Class ScannerTests
         End Try
     End Sub
 
-    ' Job 15: clicking a row shows its headers; a column click sorts; "Show Unsorted List" lists the messages again.
+    ' Job 15: clicking a row shows its headers; a column click sorts; "Show Unsorted List" lists the messages in arrival order again.
     <Fact>
     Public Sub RowClickShowsHeadersAndColumnsSort()
         Dim T = ScanMarker()
@@ -358,40 +362,53 @@ Public Class ScannerTests
                  ScanRaise("OnColumnClick", New ColumnClickEventArgs(ScanMain.colSubject.Index))
                  Assert.Equal({"a " & T, "b " & T}, Order())
                  ScanMain.UnsortedToolStripMenuItem.PerformClick()
-                 Assert.Equal(Arrival.OrderBy(Function(x) x), Order().OrderBy(Function(x) x))
+                 Assert.Equal(Arrival, Order())
              End Sub)
     End Sub
 
-    ' Job 16: "Read Message" opens the server copy in a reader; "View Source" hands a temporary copy to Notepad and erases it.
+    ' Job 16: after a Send/Receive has filed the first message, a double-click or "Read Message" on the second (listed,
+    ' its sender blocked) opens its server copy in a reader; "View Source" hands Notepad a temporary copy, then erases it.
     <Fact>
     Public Sub ReadAndViewSourceOnTheServer()
         Dim T = ScanMarker()
         ProgramFixture.ClearServers()
-        ProgramFixture.Deliver(ProgramFixture.Mail("r@r" & T & ".example", "read " & T, "the body " & T))
-        ScanRun(Sub() ScanMain.tsbScan.PerformButtonClick())
-        ScanSelect(T)
-        OnUi(Sub() ScanMain.ctxReadMessage.PerformClick())
-        Dim Reader As frmEmail = Nothing
-        WaitFor(Function()
-                    Reader = Application.OpenForms.OfType(Of frmEmail).FirstOrDefault(Function(f) f.Visible AndAlso f.TB1.Text.Contains("the body " & T))
-                    Return Reader IsNot Nothing
-                End Function)
-        OnUi(Sub() Reader.Close())
-
+        ProgramFixture.Deliver(ProgramFixture.Mail("f@f" & T & ".example", "filed " & T, "other body " & T),
+                               ProgramFixture.Mail("r@r" & T & ".example", "read " & T, "the body " & T))
+        OnUi(Sub() cBlocked.BlockSender("r@r" & T & ".example"))
         Dim Log = Path.GetTempFileName()
-        Environment.SetEnvironmentVariable("YMAIL_OPEN_LOG", Log)
         Try
+            ScanRun(Sub() ScanMain.tsbSendRcv.PerformButtonClick())
+            ScanSelect("read " & T, MouseButtons.Left)
+            For Each Read As Action In {Sub() ScanRaise("OnDoubleClick", EventArgs.Empty), Sub() ScanMain.ctxReadMessage.PerformClick()}
+                WaitFor(Function() Not CBool(ScanPriv("mvarChecking")))
+                OnUi(Read)
+                Dim Reader As frmEmail = Nothing
+                WaitFor(Function()
+                            Reader = Application.OpenForms.OfType(Of frmEmail).FirstOrDefault(Function(f) f.Visible AndAlso f.TB1.Text.Contains("body " & T))
+                            Return Reader IsNot Nothing
+                        End Function)
+                ' Disposed, not closed: a reader's close stores its window size, which the next reader scales up again.
+                OnUi(Sub()
+                         Dim Shown = Reader.TB1.Text
+                         Reader.Dispose()
+                         Assert.Contains("the body " & T, Shown)
+                     End Sub)
+            Next
+
+            Environment.SetEnvironmentVariable("YMAIL_OPEN_LOG", Log)
             WaitFor(Function() Not CBool(ScanPriv("mvarChecking")))
             OnUi(Sub() ScanMain.ctxViewSource.PerformClick())
-            WaitFor(Function() File.ReadAllText(Log).Contains("notepad: "))
-            ' The path has spaces and goes unquoted, so the stand-in may report it in pieces.
-            Dim Asked = String.Join(" ", File.ReadAllLines(Log).Where(Function(l) l.StartsWith("notepad: ")).Select(Function(l) l.Substring(9)))
+            WaitFor(Function() File.ReadAllText(Log).Contains("--- end of file"))
+            Dim Asked = File.ReadAllLines(Log).Single(Function(l) l.StartsWith("notepad: ")).Substring(9)
             Assert.EndsWith(".eml", Asked, StringComparison.OrdinalIgnoreCase)
             Assert.Contains("temp", Asked, StringComparison.OrdinalIgnoreCase)
-            WaitFor(Function() Not File.Exists(Asked.Replace("\", "/")))
+            Assert.Contains("the body " & T, File.ReadAllText(Log))
+            ' The stand-in names the file it found (in the disk's case): it is erased afterwards.
+            WaitFor(Function() Not File.Exists(File.ReadAllLines(Log).Single(Function(l) l.StartsWith("--- file: ")).Substring(10)))
         Finally
             Environment.SetEnvironmentVariable("YMAIL_OPEN_LOG", Nothing)
             File.Delete(Log)
+            OnUi(Sub() cBlocked.UnBlockSender("r@r" & T & ".example"))
         End Try
     End Sub
 
@@ -415,8 +432,9 @@ Public Class ScannerTests
         Return CSng(Val(Filter.Substring(7)))
     End Function
 
-    ' Jobs 18/23: "Mark as Junk" (confirmed) on two rows trains the Bayes filter and the row's score rises; "Show Bayes
-    ' analysis" then lists the message's words with their scores; "Mark as Not Junk" lowers the score again.
+    ' Jobs 18/23: "Mark as Junk" (confirmed) on two rows trains the Bayes filter and the row's score rises, and the first
+    ' training with no junk table yet writes one; "Show Bayes analysis" then lists the message's words with their scores;
+    ' "Mark as Not Junk" lowers the score again and the row passes.
     <Fact>
     Public Sub MarkAsJunkAndNotJunkMoveTheScore()
         Dim T = ScanMarker()
@@ -426,13 +444,25 @@ Public Class ScannerTests
                                ProgramFixture.Mail("Junk Sender <junk@j" & T & ".example>", "more junk " & T, "x"))
         ScanRun(Sub() ScanMain.tsbScan.PerformButtonClick())
         Answer(Of frmConfirmMarkAs)(Sub(f) f.cmdYes.PerformClick())
+        ' As on a fresh settings folder: no junk table, and the filter as the program starts it.
+        Dim BadTable = Path.Combine(FILTERFOLDER, "HashBad.dat").Replace("\", "/")
+        File.Delete(BadTable)
+        OnUi(Sub()
+                 fBayes = New frmBayesFilter
+                 fBayes.LoadWordHash()
+             End Sub)
         Dim s0, s1, s2 As Single
         OnUi(Sub() s0 = BayesScore("junk " & T))
         ScanSelect(T)
         OnUi(Sub()
+                 ' With "Spamminess" at its top (1.0) the marked rows score as suspicious, not as spam.
+                 Dim Cutoff = SpamCutoff
+                 SpamCutoff = 1
                  ScanMain.MarkAsJunkToolStripMenuItem.PerformClick()
+                 SpamCutoff = Cutoff
                  s1 = BayesScore("junk " & T)
              End Sub)
+        Assert.True(File.Exists(BadTable))
         ScanSelect("more junk " & T)
         Dim Words As New List(Of String)
         Answer(Of frmList)(Sub(f)
@@ -445,6 +475,7 @@ Public Class ScannerTests
         OnUi(Sub()
                  ScanMain.MarkAsNotJunkToolStripMenuItem.PerformClick()
                  s2 = BayesScore("junk " & T)
+                 Assert.Equal("pass", Row("junk " & T).ImageKey)
              End Sub)
         Assert.True(s1 > s0 AndAlso s2 < s1, s0 & " " & s1 & " " & s2)
     End Sub

@@ -49,13 +49,13 @@ Public Class SearchTests
              End Sub)
     End Sub
 
-    ' Job 74: double-clicking a result opens it in a reader; Delete (answered Yes) moves the file
-    ' to Deleted and takes it off the results.
+    ' Job 74: double-clicking a result opens it in a reader; View Source hands it to Notepad (the folder's name has a
+    ' space); Delete (answered Yes) moves the file to Deleted and takes it off the results.
     <Fact>
     Public Sub OpenAndDeleteFromResults()
         Dim Id = "S" & Guid.NewGuid.ToString("N").Substring(0, 8)
-        Dim Folder = Path.Combine(ROOTMESSAGEFOLDER, "CmpSearch" & Id)
-        Dim Msg = CmpStoreMessage("CmpSearch" & Id, ProgramFixture.Mail("Carl <carl@localhost>", Id & " result", "open me " & Id))
+        Dim Folder = Path.Combine(ROOTMESSAGEFOLDER, "Cmp Search" & Id)
+        Dim Msg = CmpStoreMessage("Cmp Search" & Id, ProgramFixture.Mail("Carl <carl@localhost>", Id & " result", "open me " & Id))
         Dim s As frmSearch = Nothing
         OnUi(Sub()
                  s = New frmSearch
@@ -72,6 +72,15 @@ Public Class SearchTests
                  Assert.Contains("open me " & Id, r.TB1.Text)
                  r.Close()
              End Sub)
+        Dim Log = Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("YMAIL_OPEN_LOG", Log)
+        Try
+            OnUi(Sub() s.ctxViewSource.PerformClick())
+            WaitFor(Function() File.ReadAllText(Log).Contains("open me " & Id))
+        Finally
+            Environment.SetEnvironmentVariable("YMAIL_OPEN_LOG", Nothing)
+            File.Delete(Log)
+        End Try
         CmpWithYes(Sub() s.ctxDelete.PerformClick())
         OnUi(Sub()
                  Assert.Equal(0, s.listResults.Items.Count)

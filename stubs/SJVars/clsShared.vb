@@ -323,7 +323,8 @@ Namespace SJVars
         Public Sub PlayWavAndWait(ByVal Filename As String)
             Try
                 Using p As New Media.SoundPlayer(clsFile.Resolve(Filename))
-                    p.PlaySync()
+                    ' Under Mono PlaySync never returns when there is no sound device: wait at most 5 s, then stop.
+                    If Not Threading.Tasks.Task.Run(Sub() p.PlaySync()).Wait(5000) Then p.Stop()
                 End Using
             Catch ex As Exception
                 clsShared.cLog.AddAction(ex, Reflection.MethodBase.GetCurrentMethod)
