@@ -379,6 +379,7 @@ Public Class ScannerTests
         Try
             ScanRun(Sub() ScanMain.tsbSendRcv.PerformButtonClick())
             ScanSelect("read " & T, MouseButtons.Left)
+            Dim Sizes As New List(Of Drawing.Size)
             For Each Read As Action In {Sub() ScanRaise("OnDoubleClick", EventArgs.Empty), Sub() ScanMain.ctxReadMessage.PerformClick()}
                 WaitFor(Function() Not CBool(ScanPriv("mvarChecking")))
                 OnUi(Read)
@@ -387,13 +388,15 @@ Public Class ScannerTests
                             Reader = Application.OpenForms.OfType(Of frmEmail).FirstOrDefault(Function(f) f.Visible AndAlso f.TB1.Text.Contains("body " & T))
                             Return Reader IsNot Nothing
                         End Function)
-                ' Disposed, not closed: a reader's close stores its window size, which the next reader scales up again.
+                ' A reader's close stores its window size: the next reader opens at that size, not larger.
                 OnUi(Sub()
                          Dim Shown = Reader.TB1.Text
-                         Reader.Dispose()
+                         Sizes.Add(Reader.Size)
+                         Reader.Close()
                          Assert.Contains("the body " & T, Shown)
                      End Sub)
             Next
+            Assert.Equal(Sizes(0), Sizes(1))
 
             Environment.SetEnvironmentVariable("YMAIL_OPEN_LOG", Log)
             WaitFor(Function() Not CBool(ScanPriv("mvarChecking")))

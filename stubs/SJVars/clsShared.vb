@@ -184,9 +184,12 @@ Namespace SJVars
             End Get
         End Property
 
-        ' The form's font; controls without a font of their own follow it.
+        ' The form's font; controls without a font of their own follow it. A form whose bounds were
+        ' restored (placed by hand) keeps them, so the font's scaling doesn't grow it on every open.
         Public Sub SetFormFont(ByVal Frm As Form, ByVal FontName As String, ByVal FontSize As Single)
+            Dim Bounds As Rectangle = Frm.Bounds
             Frm.Font = New Font(FontName, FontSize)
+            If Frm.StartPosition = FormStartPosition.Manual Then Frm.Bounds = Bounds
         End Sub
     End Class
 
