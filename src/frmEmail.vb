@@ -311,7 +311,8 @@ ErrHandler:
         cMessage.MessageBody = cMessage.MessageBody & vbCrLf & vbCrLf & cSigs.ReadSigWithDefault(SJVars.clsShared.cFile.PathOnly(cMessage.Filename))
 		
 		TB1.DetectUrls = True
-		TB1.Text = Replace(cMessage.MessageBody, vbNullChar, "")
+		' The forward's lines end in lone CRs, which Mono's RichTextBox doesn't break on: LF breaks them.
+		TB1.Text = Replace(Replace(Replace(cMessage.MessageBody, vbNullChar, ""), vbCrLf, vbLf), vbCr, vbLf)
 		
 		TB1.Select(0, 0)
 		
@@ -924,8 +925,8 @@ ErrHandler:
         SJVars.clsShared.cSubs.BusyMouse()
 
         newMessage = New SJMail.clsMessage
-        ' RichTextBox text uses bare LF line breaks, and mail lines need CR LF.
-        newMessage.MessageBody = Replace(TB1.Text, vbLf, vbCrLf)
+        ' RichTextBox text uses bare LF line breaks (Mono's keeps CR LF as given), and mail lines need CR LF.
+        newMessage.MessageBody = Replace(Replace(TB1.Text, vbCrLf, vbLf), vbLf, vbCrLf)
         newMessage.From = cmbFrom.Text
         newMessage.ReplyTo = FromAccount.ReturnAddress
         newMessage.ReturnPath = cmbFrom.Text

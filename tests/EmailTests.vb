@@ -147,6 +147,7 @@ Public Class EmailTests
         Dim Sent = ProgramFixture.SentToServer().Single(Function(m) m.Contains("Re: Read " & Id))
         Assert.Contains("In-Reply-To: " & ReadFullMessage(f).MessageID, Sent)
         Assert.Matches("(?m)^> first line\r?\n> second line\r?$", Sent)
+        Assert.Matches("wrote: \r?\n\r?\n> first line", Sent)
     End Sub
 
     ' Job 56: Print hands an HTML report with From, Subject and the body to the desktop's opener.

@@ -158,7 +158,7 @@ Public Class MailerMoreTests
                  m.ctxForwardAsAttachment.PerformClick()
                  Dim Fw = Application.OpenForms.OfType(Of frmEmail).Where(Function(f) f.Visible AndAlso Not Before.Contains(f)).ToList()
                  Assert.Equal(2, Fw.Count)
-                 Assert.Contains("Original Subject: Thanks " & Id, Fw(0).TB1.Text)
+                 Assert.Contains("Original Subject: Thanks " & Id, Fw(0).TB1.Lines)
                  Assert.Contains("donated " & Id, Fw(0).TB1.Text)
                  Assert.Contains("m1.eml", String.Join(" ", Fw(1).lstAttach.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & CStr(i.Tag))))
                  ' Both are from the first active account, and the attached file is spooled (issue 14).
