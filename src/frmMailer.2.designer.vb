@@ -1022,7 +1022,7 @@ Partial Class frmMailer
         'txtSearchString
         '
         Me.txtSearchString.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
-        Me.txtSearchString.AutoSize = False
+        Me.txtSearchString.TextBox.MinimumSize = New System.Drawing.Size(80, 0)
         Me.txtSearchString.Margin = New System.Windows.Forms.Padding(0, 3, 0, 3)
         Me.txtSearchString.MaxLength = 0
         Me.txtSearchString.Name = "txtSearchString"

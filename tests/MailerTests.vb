@@ -231,7 +231,7 @@ Public Class MailerTests
             WaitFor(Function() m.ListView1.Items.Count = 3)
             ' The search box is wide enough to be clicked (issue 14).
             OnUi(Sub()
-                     Assert.True(m.txtSearchString.Width > 20)
+                     Assert.True(m.txtSearchString.Control.Width > 20)
                      m.txtSearchString.Text = "zebra " & Id
                  End Sub)
             WaitFor(Function() MlrSubjects(m).SequenceEqual({"Zebra " & Id}))
