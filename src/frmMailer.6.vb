@@ -841,8 +841,8 @@ gotError:
 
         cFile.ReadTextFile(sFile, sMailbox)
         ' A message whose Message-ID is already in the file is not added again, and no reply is
-        ' prepared for it.
-        If cText.MyInstr(sMailbox, "Message-ID: " & CurrentMessage.MessageID) > 0 Then
+        ' prepared for it; one without a Message-ID is added each time.
+        If CurrentMessage.MessageID <> "" AndAlso cText.MyInstr(sMailbox, "Message-ID: " & CurrentMessage.MessageID) > 0 Then
             cLog.AddAction("Not adding " & CurrentMessage.Subject & " to suggestions/bugs - already there")
             Exit Sub
         Else

@@ -25,13 +25,14 @@ Public Class ArchiveTests
     End Sub
 
     ' Job 75: "Archive Now" moves read mail received before the cut-off into Archive\Y<yyyy>\<yyyy>M<MM>
-    ' (sent mail into "… Sent Items"; mail without a receive date by its Date, issue 16); unread mail stays.
+    ' (sent mail into "… Sent Items"; mail without a receive date by its Date, comment and all, issues 16
+    ' and 20); unread mail stays.
     <Fact>
     Public Sub ArchiveMovesOldReadMailIntoDatedFolders()
         Dim Id = CfgUnique()
         File.WriteAllText(Path.Combine(INBOXFOLDER, Id & "r.eml"), Stored(Id & " read", True, "2015-03-10 10:00:00"))
         File.WriteAllText(Path.Combine(INBOXFOLDER, Id & "u.eml"), Stored(Id & " unread", False, "2015-03-10 10:00:00"))
-        File.WriteAllText(Path.Combine(INBOXFOLDER, Id & "d.eml"), Stored(Id & " undated", True, "").Replace("Mon, 14 Dec 2026", "Tue, 10 Mar 2015"))
+        File.WriteAllText(Path.Combine(INBOXFOLDER, Id & "d.eml"), Stored(Id & " undated", True, "").Replace("Mon, 14 Dec 2026 10:00:00 +0000", "Tue, 10 Mar 2015 10:00:00 +0000 (UTC)"))
         File.WriteAllText(Path.Combine(SENTITEMSFOLDER, Id & "s.eml"), Stored(Id & " sent", True, "2015-04-02 10:00:00"))
         Dim m = CfgMailer(), n0 = Messages.Count
         CfgModal(Of frmArchive)(Sub() m.tsmArchiveMail.PerformClick(),

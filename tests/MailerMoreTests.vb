@@ -1,6 +1,7 @@
 ' Tests of the mailer window's other jobs: attachments, junk, drag-and-drop, server list, canned reply, forward, view source, export, suggestions, split, folders, mail merge, dupes, inbox filters (jobs 33, 35, 37, 40, 41, 43-53).
 Imports System.Windows.Forms
 Imports System.Reflection
+Imports System.Text.RegularExpressions
 
 <Collection("Program")>
 Public Class MailerMoreTests
@@ -231,7 +232,7 @@ Public Class MailerMoreTests
     ' Job 48: a "name,folder" line of SuggestionFiles.txt becomes a menu item (as the mailer's Load
     ' builds it); clicking it appends the sender and text to that file, marks the message read and
     ' replied and opens a reply with the suggestion header for that program; a second click adds
-    ' nothing and opens no second reply.
+    ' nothing and opens no second reply. A message without a Message-ID is filed each time (issue 20).
     <Fact>
     Public Sub SuggestionIsFiledAndAReplyPrepared()
         Dim Id = MlrId()
@@ -240,7 +241,8 @@ Public Class MailerMoreTests
         Dim Header = Path.Combine(DATAFOLDER, "SuggestionHeader.txt")
         File.WriteAllText(List, "Prog" & Id & "," & Target & vbCrLf)
         File.WriteAllText(Header, "Your idea for @Progname@ is noted." & vbCrLf)
-        Dim Folder = MlrFolder(MlrMsg("Ann <ann@localhost>", "Idea " & Id, "make it blue " & Id))
+        Dim NoId = Regex.Replace(MlrMsg("Bo <bo@localhost>", "Bug " & Id, "crashes " & Id), "Message-ID: .*\r\n", "")
+        Dim Folder = MlrFolder(MlrMsg("Ann <ann@localhost>", "Idea " & Id, "make it blue " & Id), NoId, NoId.Replace("Bug ", "Bug2 "))
         Dim m = MlrMailer()
         MlrShow(m, Folder)
         Try
@@ -264,6 +266,14 @@ Public Class MailerMoreTests
                      Item.PerformClick()
                      Assert.Equal(Text, File.ReadAllText(Target))
                      Assert.DoesNotContain(Application.OpenForms.OfType(Of frmEmail), Function(f) f.Visible AndAlso Not Before.Contains(f))
+                     For Each Subject In {"Bug " & Id, "Bug2 " & Id}
+                         MlrClick(m, Subject)
+                         Item.PerformClick()
+                         Dim Reply = Application.OpenForms.OfType(Of frmEmail).Single(Function(f) f.Visible AndAlso Not Before.Contains(f))
+                         Assert.Equal("RE: " & Subject, Reply.txtSubject.Text)
+                         Reply.Hide()
+                     Next
+                     Assert.Equal(2, Regex.Matches(File.ReadAllText(Target), "crashes " & Id).Count)
                  End Sub)
         Finally
             File.Delete(List)

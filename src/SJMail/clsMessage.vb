@@ -397,11 +397,16 @@ Namespace Global.SJMail
         End Property
 
         ''' <summary>When the program received the message, "yyyy-MM-dd HH:mm:ss"; without that header,
-        ''' the date the message carries (SendDate); "" when it has neither.</summary>
+        ''' the moment of the date the message carries (SendDate, comments aside) in that form; "" when
+        ''' it has neither that can be read.</summary>
         Public Property ReceiveDate() As String
             Get
                 Dim Received As String = RawHeader(yMail2.modConst.YMAILRCVDATEHEADER)
-                Return If(Received <> "", Received, SendDate)
+                If Received <> "" Then Return Received
+                Dim Sent As DateTimeOffset
+                If DateTimeOffset.TryParse(Regex.Replace(SendDate, "\([^)]*\)", ""), Globalization.CultureInfo.InvariantCulture,
+                                           Globalization.DateTimeStyles.AllowWhiteSpaces, Sent) Then Return Sent.LocalDateTime.ToString("yyyy-MM-dd HH:mm:ss")
+                Return ""
             End Get
             Set(ByVal Value As String)
                 SetHeader(yMail2.modConst.YMAILRCVDATEHEADER, Value)
