@@ -56,19 +56,12 @@ Friend Module CmpMailWindowHelp
                                         Next
                                     End Sub
                  t.Start()
-                 ' The harness's own answer list also says Yes meanwhile, so its timer can't close a box first.
-                 Dim Answers = DirectCast(GetType(TestUi).GetField("Answers", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Dictionary(Of Type, Action(Of Form)))
-                 Dim BoxType = GetType(MessageBox).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm")
-                 If BoxType IsNot Nothing Then Answers(BoxType) = Sub(f)
-                                                                      f.DialogResult = DialogResult.Yes
-                                                                      f.Close()
-                                                                  End Sub
+                 ' The harness's own answer list also says Yes meanwhile (ScanYes), so its timer can't close a box first.
                  Try
-                     Action()
+                     ScanYes(Action)
                  Finally
                      t.Stop()
                      t.Dispose()
-                     If BoxType IsNot Nothing Then Answers.Remove(BoxType)
                  End Try
              End Sub)
     End Sub

@@ -401,9 +401,7 @@ Public Class MailerMoreTests
         File.WriteAllText(Path.Combine(INBOXFOLDER, "mlr" & Id & "b.eml"), MlrMsg("Ann <ann@localhost>", "stays" & Id, "y"))
         Dim m = MlrMailer()
         Try
-            File.AppendAllText(Rules, "Filtername, Mlr " & Id & vbCrLf & "FilterField, Subject:" & vbCrLf & "FilterComparison, cnt" & vbCrLf &
-                               "FilterString, rulemove" & Id & vbCrLf & "FilterOR, 0" & vbCrLf & "FilterAction, " & CInt(eAction.MoveToFolder) & vbCrLf &
-                               "FilterDest, " & Dest & vbCrLf & "FilterStop, -1" & vbCrLf)
+            File.AppendAllText(Rules, ScanRuleText("Mlr " & Id, "rulemove" & Id, eAction.MoveToFolder, Dest))
             OnUi(Sub()
                      fLocalFilters.ReloadFilters(True)
                      m.tsmApplyInboxFilters.PerformClick()

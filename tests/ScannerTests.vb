@@ -101,6 +101,13 @@ Friend Module ScanUi
         Return Seen
     End Function
 
+    ''' <summary>A rule's lines as the filter files keep them: "subject contains SubjectText → Action (Dest)", last rule applied.</summary>
+    Friend Function ScanRuleText(ByVal Name As String, ByVal SubjectText As String, ByVal Action As eAction, ByVal Dest As String) As String
+        Return "Filtername, " & Name & vbCrLf & "FilterField, Subject:" & vbCrLf & "FilterComparison, cnt" & vbCrLf &
+               "FilterString, " & SubjectText & vbCrLf & "FilterOR, 0" & vbCrLf & "FilterAction, " & CInt(Action) & vbCrLf &
+               "FilterDest, " & Dest & vbCrLf & "FilterStop, -1" & vbCrLf
+    End Function
+
     ''' <summary>Adds a download rule "subject contains Text → delete from server" to F\Rules.txt; Dispose puts the file back.</summary>
     Friend Class ScanRule
         Implements IDisposable
@@ -109,9 +116,7 @@ Friend Module ScanUi
 
         Public Sub New(ByVal Name As String, ByVal SubjectText As String)
             Before = If(File.Exists(RulesFile), File.ReadAllText(RulesFile), Nothing)
-            File.AppendAllText(RulesFile, "Filtername, " & Name & vbCrLf & "FilterField, Subject:" & vbCrLf & "FilterComparison, cnt" & vbCrLf &
-                               "FilterString, " & SubjectText & vbCrLf & "FilterOR, 0" & vbCrLf & "FilterAction, " & CInt(eAction.DeleteFromServer) & vbCrLf &
-                               "FilterDest, " & vbCrLf & "FilterStop, -1" & vbCrLf)
+            File.AppendAllText(RulesFile, ScanRuleText(Name, SubjectText, eAction.DeleteFromServer, ""))
             OnUi(Sub() fFilters.ReloadFilters(False))
         End Sub
 
@@ -247,9 +252,7 @@ Public Class ScannerTests
         Dim Folder = Path.Combine(ROOTMESSAGEFOLDER, "Scan" & T)
         Dim Dor = False
         Try
-            File.AppendAllText(LocalRules, "Filtername, File " & T & vbCrLf & "FilterField, Subject:" & vbCrLf & "FilterComparison, cnt" & vbCrLf &
-                               "FilterString, file" & T & vbCrLf & "FilterOR, 0" & vbCrLf & "FilterAction, " & CInt(eAction.MoveToFolder) & vbCrLf &
-                               "FilterDest, Scan" & T & vbCrLf & "FilterStop, -1" & vbCrLf)
+            File.AppendAllText(LocalRules, ScanRuleText("File " & T, "file" & T, eAction.MoveToFolder, "Scan" & T))
             OnUi(Sub()
                      fLocalFilters.ReloadFilters(True)
                      Dor = ScanAccount.POP3Server.DeleteOnRetrieve
