@@ -127,8 +127,8 @@ Public Class clsBlocked
             ' repeated calls cost one date check. The first call always loads, because the field
             ' starts at the default Date.
             If IgnorefDate = cFile.FileDate(IgnoreFile) Then Exit Sub
-            IgnorefDate = cFile.FileDate(IgnoreFile)
-            LoadList(IgnoreFile, IgnoreRec, True)
+            Dim fDate As Date = cFile.FileDate(IgnoreFile)
+            If LoadList(IgnoreFile, IgnoreRec, True) Then IgnorefDate = fDate
 
         Catch ex As Exception
             cLog.AddAction(ex, Reflection.MethodInfo.GetCurrentMethod)
@@ -144,8 +144,8 @@ Public Class clsBlocked
 
         Try
             If BlockfDate = cFile.FileDate(BlockedSenderFile) Then Exit Sub
-            BlockfDate = cFile.FileDate(BlockedSenderFile)
-            LoadList(BlockedSenderFile, BlockedSenders, True)
+            Dim fDate As Date = cFile.FileDate(BlockedSenderFile)
+            If LoadList(BlockedSenderFile, BlockedSenders, True) Then BlockfDate = fDate
         Catch ex As Exception
             cLog.AddAction(ex, Reflection.MethodInfo.GetCurrentMethod)
         End Try
@@ -159,8 +159,8 @@ Public Class clsBlocked
     Private Sub LoadBlockedDomainList()
         Try
             If BlockSenderDomainfDate = cFile.FileDate(BlockedDomainFile) Then Exit Sub
-                BlockSenderDomainfDate = cFile.FileDate(BlockedDomainFile)
-                LoadList(BlockedDomainFile, BlockedSenderDomains, True)
+                Dim fDate As Date = cFile.FileDate(BlockedDomainFile)
+                If LoadList(BlockedDomainFile, BlockedSenderDomains, True) Then BlockSenderDomainfDate = fDate
         Catch ex As Exception
 
             cLog.AddAction(ex, Reflection.MethodInfo.GetCurrentMethod)
@@ -179,8 +179,8 @@ Public Class clsBlocked
         ' In BlockRecip and UnBlockRecip it goes to their On Error handler.
         If BlockRecipfDate = cFile.FileDate(BlockedRecipFile) Then Exit Sub
         Try
-            BlockRecipfDate = cFile.FileDate(BlockedRecipFile)
-            LoadList(BlockedRecipFile, BlockedRecip, True)
+            Dim fDate As Date = cFile.FileDate(BlockedRecipFile)
+            If LoadList(BlockedRecipFile, BlockedRecip, True) Then BlockRecipfDate = fDate
         Catch ex As Exception
             cLog.AddAction(ex, Reflection.MethodInfo.GetCurrentMethod)
         End Try
@@ -194,7 +194,7 @@ Public Class clsBlocked
     Private Function SaveList(ByVal Filename As String, ByVal mCol As VB.Collection) As Boolean
 
         Dim inum As Integer
-        Dim sfile As IO.StreamWriter
+        Dim sfile As IO.StreamWriter = Nothing
         SaveList = False
         Call SetFilenames()
         If mCol Is Nothing Then Exit Function
@@ -219,6 +219,12 @@ Public Class clsBlocked
 
         Catch ex As Exception
             cLog.AddAction(ex, Reflection.MethodInfo.GetCurrentMethod)
+            If sfile IsNot Nothing Then
+                Try
+                    sfile.Dispose()
+                Catch
+                End Try
+            End If
         End Try
     End Function
 
