@@ -216,9 +216,14 @@ ProcError:
             ' then process whatever is left in the inbox collection, on the basis they aren't in the cache
             '     eg they are new emails
             If MailCol.Count > 0 Then
-                ' Zipped entries are skipped here. CacheZippedFiles checks them against the
-                ' archive's date and size instead.
+                ' Zipped entries are only checked for a missing archive here. CacheZippedFiles checks
+                ' them against the archive's date and size instead.
                 For Each cMessage In MailCol
+                    If cMessage.Zipped Then
+                        If Not ZipFiles.Contains(cFile.FileOnly(cMessage.ZipContainer)) Then
+                            ObsoleteEmlFiles.Add("*" & cFile.FileOnly(cMessage.Filename))
+                        End If
+                    End If
                     If Not cMessage.Zipped Then
                         EmlFilename = cFile.FileOnly(cMessage.Filename)
                         FileNum += 1
@@ -331,13 +336,15 @@ ProcError:
 
             cDelay.DoEvents()
 
-            ' These two lines are skipped if anything above throws. The error is only logged.
+            ' These two lines are skipped if anything above throws. The error is logged and
+            ' Filling is cleared.
             Filling = False
             Filled = True
 
 
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
+            Filling = False
         End Try
     End Sub
 
@@ -373,8 +380,10 @@ ProcError:
     ''' Dirty is set only when something is actually removed.
     ''' </summary>
     Public Sub RemoveMsg(ByVal cMessage As clsMessage)
-        If MailCol.Contains(cFile.FileOnly(cMessage.Filename)) Then
-            MailCol.Remove(cFile.FileOnly(cMessage.Filename))
+        Dim MsgKey As String = cFile.FileOnly(cMessage.Filename)
+        If cMessage.Zipped Then MsgKey = "*" & MsgKey
+        If MailCol.Contains(MsgKey) Then
+            MailCol.Remove(MsgKey)
             Dirty = True
         End If
     End Sub
@@ -664,6 +673,8 @@ ProcError:
         Dim msg As clsMessage
         Dim ZippedFileName As String
         Dim entry As ZipEntry
+        Dim SeenEntries As New Collection
+        Dim GoneEntries As New Collection
         zStream = New clsStream
 
         Dim Buffer As String = ""
@@ -680,6 +691,9 @@ ProcError:
 
                     ' The "*" prefix keeps these keys apart from loose files with the same name.
                     ZippedFileName = "*" & ftInfo.strFilenameOnly
+                    If Not SeenEntries.Contains(ZippedFileName) Then
+                        SeenEntries.Add(ZippedFileName, ZippedFileName)
+                    End If
 
                     If MailCol.Contains(ZippedFileName) Then
                         msg = DirectCast(MailCol(ZippedFileName), clsMessage)
@@ -724,6 +738,19 @@ ProcError:
 
                 entry = zStream.NextEntry
             End While
+
+            ' Entries of this archive that are no longer in it are dropped.
+            For Each msg In MailCol
+                If msg.Zipped AndAlso String.Equals(cFile.FileOnly(msg.ZipContainer), cFile.FileOnly(ZipFileWithPath), StringComparison.OrdinalIgnoreCase) Then
+                    If Not SeenEntries.Contains("*" & cFile.FileOnly(msg.Filename)) Then
+                        GoneEntries.Add("*" & cFile.FileOnly(msg.Filename))
+                    End If
+                End If
+            Next
+            For Each ZippedFileName In GoneEntries
+                MailCol.Remove(ZippedFileName)
+                mvarDirty = True
+            Next
 
             zStream.CloseZip()
 
