@@ -41,7 +41,7 @@ Class clsContact
 		
 		' The trailing comma keeps "Work" from matching "Workshop,". The comparison ignores case,
 		' and only this check trims GroupName.
-		If InStr(1, strGroupList, Trim(GroupName) & ",", CompareMethod.Text) > 0 Then
+		If InStr(1, "," & strGroupList, "," & Trim(GroupName) & ",", CompareMethod.Text) > 0 Then
 			InGroup = True
 		End If
 	End Function
@@ -54,10 +54,10 @@ Class clsContact
 	End Sub
 	
 	Sub RemoveFromGroup(ByVal GroupName As String)
-		strGroupList = Replace(strGroupList, GroupName & ",", "")
+		strGroupList = Mid(Replace("," & strGroupList, "," & GroupName & ",", ",", Compare:=CompareMethod.Text), 2)
 	End Sub
 	
 	Sub RenameGroup(ByVal OldGroupName As String, ByVal NewGroupName As String)
-		strGroupList = Replace(strGroupList, OldGroupName & ",", NewGroupName & ",")
+		strGroupList = Mid(Replace("," & strGroupList, "," & OldGroupName & ",", "," & NewGroupName & ",", Compare:=CompareMethod.Text), 2)
 	End Sub
 End Class
