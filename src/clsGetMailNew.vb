@@ -73,7 +73,7 @@ Public Class clsGetMailNew
         clsShared.cSubs.BusyMouse()
         Retrievemode = clsGetMailNew.eDoWhat.DownloadSpecific
         MsgNumToFetch = MessageNum
-        BeginTransfer(AccountID, False)
+        BeginTransfer(AccountID, True)
     End Sub
 
     Public Sub GetHeaders(ByVal AccountID As Integer, ByVal vDeleteSpam As Boolean, ByVal AllAccounts As Boolean)
@@ -103,7 +103,7 @@ Public Class clsGetMailNew
 
         TotalMsgCount = 0
 
-        ReadAccountDetails(AccountID, AllAccounts)
+        If Not ReadAccountDetails(AccountID, AllAccounts) Then Exit Sub
 
         DeleteOnRetrieve = cPop3Account.DeleteOnRetrieve
         MailTimeout = clsShared.cSettings.sGet("MailTimeout", 30)
@@ -157,7 +157,7 @@ Public Class clsGetMailNew
             End If
         End If
         If cPop3Account.SSLRqd Then SSL = True
-        ReadAccountDetails = False
+        ReadAccountDetails = True
     End Function
 
     Private Sub BGW_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles BGW.DoWork
