@@ -116,6 +116,7 @@ Public Class clsHashTable2
 
         Dim oEntry, X As Object
         Dim Writer As System.IO.StreamWriter
+        Dim Failed As Boolean
 
         Writer = cFile.OpenOutputStream(Filename)
         ' File layout is a header line, then NumberMails, then one "score,word" line per entry,
@@ -127,17 +128,18 @@ Public Class clsHashTable2
             oEntry = X
             ' The score comes first so LoadTable can split at the first comma and keep any commas
             ' inside the word.
-            Writer.WriteLine(oEntry.value & "," & oEntry.key)
+            Writer.WriteLine(CSng(oEntry.value).ToString(System.Globalization.CultureInfo.InvariantCulture) & "," & oEntry.key)
         Next
         Writer.Close()
 
         cDelay.DoEvents()
-        mvarDirty = False
+        If Not Failed Then mvarDirty = False
 
         Exit Sub
 
 
 ErrorHandler:
+        Failed = True
         cLog.AddAction(Err, System.Reflection.MethodBase.GetCurrentMethod)
         Resume Next
 
@@ -213,8 +215,8 @@ ErrorHandler:
                     word = Trim(Wordarray(1))
                     ' Scores below MinValue are dropped, so the default of 0 drops negative
                     ' scores.
-                    If CSng(Score) >= MinValue Then
-                        InsertRecord(word, CSng(Score))
+                    If CSng(Val(Score)) >= MinValue Then
+                        InsertRecord(word, CSng(Val(Score)))
                     End If
                 End If
             End If
