@@ -65,11 +65,11 @@ Friend Class clsMacros
         Lines = Split(Fileread, vbCrLf)
 
         For Index = 1 To Numberwords
-            ' Splits at the first space only, so the expansion may contain spaces. Every line
-            ' needs at least one space, or Temp(1) does not exist.
+            ' Splits at the first space only, so the expansion may contain spaces. A line
+            ' without a space gets an empty expansion.
             Temp = Split(Lines(Index - 1), " ", 2)
             filemacros(Index) = Temp(0)
-            filewords(Index) = Temp(1)
+            If UBound(Temp) >= 1 Then filewords(Index) = Temp(1) Else filewords(Index) = ""
         Next
 
         ' The arrays are replaced only after every line has parsed.
