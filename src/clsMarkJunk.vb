@@ -26,6 +26,7 @@ Public Class clsMarkJunk
         fConfirmMarkAs.ShowDialog()
 
         Dim ClickedYes As Boolean = fConfirmMarkAs.ClickedYes
+        fConfirmMarkAs.Dispose()
 
         'Check that user clicked yes
         If Not ClickedYes Then Exit Sub
