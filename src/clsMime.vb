@@ -12,12 +12,12 @@ Public Class clsMime
 
         Dim ReturnText As String = ""
 
-        ' With the HTML part first and a plain part last, the HTML part converted to text is
+        ' With the HTML part first and a plain part second, the HTML part converted to text is
         ' joined to part 2 decoded, so both versions are kept.
         If cMessage.MimePartCount >= 2 Then ' this is to deal with a special case where the html and text are in a multipart/alternative & the html appears first
 
             If cMessage.MimePart(1).ContentType = "text/html" Then
-                If cMessage.MimePart(cMessage.MimePartCount - 1).ContentType = "text/plain" Then
+                If cMessage.MimePart(2).ContentType = "text/plain" Then
                     ReturnText = ExtractHTMLMessage(cMessage, 1) & vbCrLf & ExtractTextMessage(cMessage, 2)
                     Return FinalPolish(ReturnText)
                 End If
@@ -28,7 +28,7 @@ Public Class clsMime
             ' A plain part with a filename is an attachment, so only unnamed plain parts count as
             ' the message body.
             If cMessage.MimePart(Inner).ContentType = "text/plain" And cMessage.MimePart(Inner).Filename = "" Then
-                ReturnText = cMessage.MimePart(Inner).Content
+                ReturnText = ExtractTextMessage(cMessage, Inner)
                 ' An empty plain part ends the search, and the HTML parts are tried next.
                 If ReturnText = "" Then Exit For
                 ReturnText = FinalPolish(ReturnText)
