@@ -21,6 +21,7 @@ Public Class clsSigs
             .Filename = IO.Path.Combine(SigPath, "sig.txt")
             .ShowDialog()
             .Close()
+            .Dispose()
         End With
     End Sub
 
