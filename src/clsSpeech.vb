@@ -13,14 +13,14 @@ Public Class clsSpeech
         If SpeechAvailable() Then
             ' The engine is created on first use, and only when speech is available.
             Init()
-            Talker.Say(StringToSay)
+            If Talker IsNot Nothing Then Talker.Say(StringToSay)
         End If
     End Sub
 
     Public Sub StopSpeaking()
         If SpeechAvailable() Then
             Init()
-            Talker.StopSpeaking()
+            If Talker IsNot Nothing Then Talker.StopSpeaking()
         End If
     End Sub
 
