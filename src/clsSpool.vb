@@ -72,7 +72,7 @@ Public Class clsSpool
 		' joined on this delimiter.
 		sDelim = ";"
 
-		etPriority = MAIL_PRIORITY.NORMAL_PRIORITY
+		Priority = MAIL_PRIORITY.NORMAL_PRIORITY
 
 	End Sub
 
@@ -214,8 +214,8 @@ Public Class clsSpool
 				' Str puts a leading space before a positive number, such as Str(3) = " 3", and
 				' Trim removes it. The enum values 1, 3 and 5 go into the header directly.
 				sOutput.AppendLine("X-Priority: " & Trim(Str(etPriority)))
-				' psPriority is filled only by the Priority setter. The constructor assigns
-				' etPriority directly, so this header stays empty until Priority is set.
+				' psPriority is filled only by the Priority setter, which the constructor calls
+				' with the normal priority.
 				sOutput.AppendLine("X-MSMail-Priority: " & psPriority)
 				sOutput.AppendLine("X-Mailer: yMail " & My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & My.Application.Info.Version.Revision)
 				If pbReceipt Then
@@ -419,6 +419,8 @@ Public Class clsSpool
 			On Error Resume Next
 
 			If Value = "" Then
+				RemoveError(ERR_FILE_NOT_EXIST)
+				cMail.Attachments = New String() {}
 				Exit Property
 			End If
 			' The earlier file-not-found error is cleared before the list is revalidated. Any file
@@ -627,7 +629,7 @@ ErrHandler:
 
 			If Len(Value) <> 0 Then
 				Value = Replace(Value, "\", "/")
-				If InStr(1, Value, "http://", CompareMethod.Text) = 0 Then
+				If InStr(1, Value, "http://", CompareMethod.Text) = 0 AndAlso InStr(1, Value, "https://", CompareMethod.Text) = 0 Then
 					Value = "http://" & Value
 				End If
 				If Not Value.EndsWith("/") Then
@@ -862,6 +864,11 @@ ErrHandler:
 		Public WriteOnly Property ToDisplayNames() As String()
 			Set(ByVal Value As String())
 				cToDisplayName.ArrayToCollection(Value)
+				If cToDisplayName.Count = 0 Then Exit Property
+				cToDisplayName.Clear()
+				For Each sName As String In Value
+					cToDisplayName.Add(sName)
+				Next sName
 			End Set
 		End Property
 
@@ -898,6 +905,11 @@ ErrHandler:
 		Public WriteOnly Property CcDisplayNames() As String()
 			Set(ByVal Value As String())
 				cCcDisplayName.ArrayToCollection(Value)
+				If cCcDisplayName.Count = 0 Then Exit Property
+				cCcDisplayName.Clear()
+				For Each sName As String In Value
+					cCcDisplayName.Add(sName)
+				Next sName
 			End Set
 		End Property
 
