@@ -33,7 +33,7 @@ Public Class frmAddSnippet
                     sIn = sFolders(0).Trim
                 Else
                     sIn = sFolders(sFolders.Length - 1).Trim
-                    sFolder = Replace(sSnippet(0), sIn, "")
+                    sFolder = Strings.Left(sSnippet(0), InStrRev(sSnippet(0), "\"))
 
                 End If
                 If sFolder.Contains("\") = True Then
