@@ -184,7 +184,7 @@ getout:
                         datMessageReceived = objMessage.ReceiveDate
                         ' AddDays(1).Date includes messages received at any time on the cutoff
                         ' day. Only messages already read are archived.
-                        If datMessageReceived < datArchiveDate.AddDays(1).Date And objMessage.Read Then
+                        If objMessage IsNot Nothing AndAlso datMessageReceived < datArchiveDate.AddDays(1).Date AndAlso objMessage.Read Then
                             ' Find year folder
                             strFullPath = System.IO.Path.Combine(ARCHIVEFOLDER, "Y" & Format(datMessageReceived, "yyyy"))
                             cFile.MkMissingDir(strFullPath)
