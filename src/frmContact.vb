@@ -106,11 +106,13 @@ L0:
         On Error GoTo L0
 
         Dim Address As New clsContact
+        Dim Original As clsContact = Nothing
 
         mvarCancelled = False
 
         ' Removing by the key the dialog was opened with means a changed key leaves no stale
         ' entry. An empty OriginalKey skips removal, so UpdateContact gets the entry as new.
+        If OriginalKey <> "" Then Original = Contacts.Item(OriginalKey)
         If OriginalKey <> "" Then Contacts.RemoveByKey(OriginalKey)
 
         Address.strEmail = txtEmail.Text
@@ -138,7 +140,9 @@ L0:
         ' Only tags are trimmed; other fields are stored as typed.
         Address.strTags = Trim(txtTags.Text)
 
+        On Error GoTo L1
         Contacts.UpdateContact(Address)
+        On Error GoTo L0
 
         Contacts.SaveContacts()
         ' Cleared so a second Save on this instance removes nothing.
@@ -152,6 +156,14 @@ L0:
         ' Errors are logged and execution resumes at the next statement, so a failed step does not
         ' stop the remaining steps from running.
         Resume Next
+L1:
+        Call clsShared.cLog.AddAction(Err, System.Reflection.MethodBase.GetCurrentMethod)
+        Resume L2
+L2:
+        ' The entry could not be stored: put the removed entry back, save nothing and keep the dialog open.
+        On Error GoTo L0
+        If Not Original Is Nothing Then Contacts.UpdateContact(Original)
+        Exit Sub
     End Sub
 
 	Private Sub frmContact_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
