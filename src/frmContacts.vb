@@ -130,6 +130,8 @@ cmdC_Err:
                     bLargeBracket = False
                 ElseIf (iAscii = 10) Or (iAscii = 13) Then
                     Mid(sInput, iLenBuf, 1) = " "
+                ElseIf (iAscii = 44) Then
+                    Mid(sInput, iLenBuf, 1) = Chr(1)
                 End If
             Else
                 If (iAscii = 34) Then
@@ -147,6 +149,9 @@ cmdC_Err:
 
         For x = 1 To UBound(sTemp)
             sTok = Split(sTemp(x), ",")
+            For p = 0 To UBound(sTok)
+                sTok(p) = Replace(sTok(p), Chr(1), ",")
+            Next
             ' A row is imported only when its field count equals the header's. For example, with a
             ' 3-column header a row with 4 fields is skipped without a message, and so is a blank
             ' line, which splits to a single field.
@@ -202,6 +207,7 @@ mnuE_Err:
             FillTags()
             FillList(cmbTags.Text)
         Catch ex As Exception
+            clsShared.cLog.AddAction("Error adding contact", ex.Message, "")
         End Try
     End Sub
 
