@@ -986,12 +986,12 @@ ErrHandler:
 
             ' Listeners receive an empty string when no file was rewritten.
             RaiseEvent SavedReply(strReplyPath)
+
+            EditMode = False
+            Finished = True
         End If
 
         Spacejock.cDelay.DoEvents()
-
-        EditMode = False
-        Finished = True
 
     End Sub
 
