@@ -75,8 +75,15 @@ Friend Class frmMailMerge
             MsgBox("You can't send an email until you set up a mail account.")
             Exit Sub
         End If
-        ' This always picks the first account. The saved MergeSendAccountID is not applied here.
+        ' The first account is the default; the saved MergeSendAccountID is applied when it matches.
         cmbAccount.SelectedIndex = 0
+        Dim sSavedID As String = clsShared.cSettings.sGet("MergeSendAccountID", "")
+        For i As Integer = 0 To cmbAccount.Items.Count - 1
+            If CType(cmbAccount.Items(i), SJMail.clsAccount).ID = sSavedID Then
+                cmbAccount.SelectedIndex = i
+                Exit For
+            End If
+        Next
 Exit_Handler:
         Exit Sub
 Err_Handler:
