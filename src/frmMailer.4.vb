@@ -157,7 +157,16 @@ ErrorTrap:
             Dim TextSize As SizeF
 
             g.Clear(picMailHeader.BackColor)
-            If cMessage.Subject = "" And cMessage.From = "" Then Exit Sub
+            If cMessage.Subject = "" And cMessage.From = "" Then
+                g.Dispose()
+                b.Dispose()
+                f1.Dispose()
+                f2.Dispose()
+                fBold.Dispose()
+                fItalic.Dispose()
+                br.Dispose()
+                Exit Sub
+            End If
 
             sngStartY = 2
             sngStartX = 2
@@ -220,8 +229,15 @@ ErrorTrap:
             TextSize = g.MeasureString(TextToPrint, f2)
             sngStartX += TextSize.Width
 
+            Dim oldImage As Image = picMailHeader.Image
             picMailHeader.Image = b
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             g.Dispose()
+            f1.Dispose()
+            f2.Dispose()
+            fBold.Dispose()
+            fItalic.Dispose()
+            br.Dispose()
         Catch ex As Exception
             cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         End Try
@@ -266,8 +282,14 @@ ErrorTrap:
         TextSize = g.MeasureString(TextToPrint, f1)
         sngStartX += TextSize.Width
 
+        Dim oldImage As Image = picMailFooter.Image
         picMailFooter.Image = b
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         g.Dispose()
+        f1.Dispose()
+        fBold.Dispose()
+        fItalic.Dispose()
+        br.Dispose()
         Exit Sub
 ErrorTrap:
         cLog.AddAction(Err, System.Reflection.MethodBase.GetCurrentMethod)
@@ -540,14 +562,14 @@ ErrorTrap:
                 Dim strF As String = cFile.FileOnly(NewFilename)
                 ' Zipped messages are skipped and stay where they are. Only plain message files
                 ' are moved.
-                If msg.Zipped = False Then
+                If msg IsNot Nothing AndAlso msg.Zipped = False Then
                     ' A free name in the destination is chosen so an existing message file there
                     ' is not overwritten.
                     NewFilename = modSubs.GetUnusedFilename(msg.Read, DestFolder, cFile.FileWithoutExt(strF), ".eml")
 
-                    RemoveMsgFromCache(CStr(NodeToUpdate.Tag), FileOnly)
                     Try
                         cFile.MoveFile(FullFilename, NewFilename)
+                        RemoveMsgFromCache(CStr(NodeToUpdate.Tag), FileOnly)
                         ' The header is re-read from the new path so the cache entry and counters
                         ' use the moved filename.
                         msg = ReadMessageHeader(NewFilename)
@@ -565,7 +587,7 @@ ErrorTrap:
                             'attempt to resuscitate flakey listview
                         End Try
                         Try
-                            If ListView1.Items.ContainsKey(FullFilename) Then
+                            If ListView1.Items.ContainsKey(FileOnly) Then
                                 ListView1.Items.RemoveByKey(FileOnly)
                             Else
                                 ' When the dragged item is not found in the list, the source
