@@ -118,10 +118,6 @@ gotError:
         CurrentMessage = modLoadSaveMsg.ReadFullMessage(MessageFilename)
         If CurrentMessage Is Nothing = False Then
 
-            ' The cache gets the joined string whether or not the file is rewritten. For example,
-            ' tags "work" plus "urgent" give "work,urgent".
-            ChangeMessageInCacheTags(MessageFolder, CurrentMessage.Filename, CurrentMessage.Tags & "," & TagsToAdd)
-
             ' Only save when necessary
             If CurrentMessage.TagsPresent(TagsToAdd) = False Then
 
@@ -129,6 +125,10 @@ gotError:
                 modLoadSaveMsg.SaveMessage(CurrentMessage)
 
             End If
+
+            ' The cache gets the same tags as the file. For example, tags "work" plus "urgent"
+            ' give "work,urgent".
+            ChangeMessageInCacheTags(MessageFolder, CurrentMessage.Filename, CurrentMessage.Tags)
 
         End If
 
@@ -307,6 +307,7 @@ gotError:
         ' The old unread marker is always removed first. A new one is created only when at least
         ' one item is unread.
         cCounters.RemoveUnreadTag(FullPath)
+        If bAllRead = False Then cCounters.CreateUnreadTag(FullPath, vUnread)
 
         ' Need to do this even without a treeview selection - as data may be
         ' moved between folders without the folders being selected
@@ -323,7 +324,6 @@ gotError:
 
             Else
                 TreeView1.SelectedNode.NodeFont = New Font(TreeView1.Font, FontStyle.Bold)
-                cCounters.CreateUnreadTag(FullPath, vUnread)
                 TreeView1.SelectedNode.Text = TreeView1.SelectedNode.Tag & " (" & vUnread & ")"
             End If
 
@@ -433,6 +433,8 @@ gotError:
     End Sub
     Private Sub tsbReadUnread_Click(sender As Object, e As EventArgs) Handles tsbReadUnread.Click
 
+        If TreeView1.SelectedNode Is Nothing Then Exit Sub
+
         Dim FullPath As String
         FullPath = TreeView1.SelectedNode.Name
 
@@ -537,6 +539,7 @@ gotError:
             AddFolder(sParentFolder)
 
         Catch ex As Exception
+            cLog.ShowMinorError(ex.Message)
         End Try
     End Sub
     Private Sub ctxExportMail_Click(sender As Object, e As EventArgs) Handles ctxExportMail.Click
@@ -606,7 +609,7 @@ gotError:
         sMsg = Trim(txtMessage.SelectedText)
 
         ' Treat all endings the same
-        sMsg = Replace(sMsg, vbLf, vbCrLf)
+        sMsg = Replace(Replace(sMsg, vbCrLf, vbLf), vbLf, vbCrLf)
 
         My.Computer.Clipboard.Clear()
         My.Computer.Clipboard.SetText(sMsg, TextDataFormat.Text)
