@@ -390,10 +390,12 @@ Partial Friend Class frmMailer
 
         FormImportMail = New frmImportMail
         FormImportMail.ShowDialog()
+        Dim bImportCancelled As Boolean = FormImportMail.Cancelled
+        FormImportMail.Dispose()
 
         ' Folders are rescanned only after an import that was not cancelled, so new messages
         ' appear in the lists.
-        If FormImportMail.Cancelled Then Exit Sub
+        If bImportCancelled Then Exit Sub
 
         'AFTER LETS RESCAN FOLDERS TO PICK UP NEW MSGS
         RescanAllCaches()
@@ -457,11 +459,12 @@ Partial Friend Class frmMailer
                 HighlightedRect = nodeUnderMouse.Bounds
 
                 ' TO INDICTAE THAT IT HAS RECEIVED FOCUS
-                Dim g As Graphics = Drawing.Graphics.FromHwnd(TreeView1.Handle)
                 ' An alpha of 64 out of 255 lets the node text show through the highlight colour.
-                g.FillRectangle(New SolidBrush(Color.FromArgb(64, _
-                        Color.FromKnownColor(KnownColor.Highlight))), _
-                        HighlightedRect)
+                Using g As Graphics = Drawing.Graphics.FromHwnd(TreeView1.Handle), _
+                        br As New SolidBrush(Color.FromArgb(64, _
+                        Color.FromKnownColor(KnownColor.Highlight)))
+                    g.FillRectangle(br, HighlightedRect)
+                End Using
 
             Else
                 ' the mouse is off or not over a node - must unhighlight the last one drawn when it moved on
