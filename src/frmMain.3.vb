@@ -144,6 +144,8 @@ PROC_ERR:
             End If
         Next item
 
+        cSubs.NormalMouse()
+
         cMark = New clsMarkJunk()
         ' An empty group is not passed to clsMarkJunk.
         If colMessagesToMarkAsJunk.Count > 0 Then
