@@ -424,6 +424,7 @@ Partial Friend Class frmMain
         End While
 
 
+        ctxScanSpecific.DropDown.Items.Clear()
         tsbSendRcvDel.DropDown.Items.Clear()
         tsbScan.DropDown.Items.Clear()
         tsbScanDel.DropDown.Items.Clear()
@@ -637,7 +638,9 @@ ErrHandler:
         fMailer.BringToFront()
         DoEvents()
         DisplayMailerHint()
-        RMP.ScanEvents()
+        If NoRMP = False AndAlso Not RMP Is Nothing Then
+            RMP.ScanEvents()
+        End If
         Exit Sub
 ErrHandler:
         SJVars.clsShared.cLog.AddAction(Err, MethodBase.GetCurrentMethod)
