@@ -632,7 +632,6 @@ ErrorHandler:
         End If
         SetSearchButton()
         Searching = False
-        tssStatus.Text = ""
 
         cDelay.DoEvents()
 
