@@ -31,10 +31,10 @@ Partial Friend Class frmSettings
             cFile.EraseFile(FOLDER_LIST)
 
             'If there is an sig.txt file in the new folder, read it in.
-            If cFile.FileExists(System.IO.Path.Combine(SETTINGSFOLDER, "sig.txt")) Then
-                ' sig.txt in SETTINGSFOLDER takes precedence. The message store copy is read only
+            If cFile.FileExists(System.IO.Path.Combine(txtDataFolder.Text, "sig.txt")) Then
+                ' sig.txt in the new folder takes precedence. The message store copy is read only
                 ' when that file is missing.
-                cFile.ReadTextFile(System.IO.Path.Combine(SETTINGSFOLDER, "sig.txt"), txtSig.Text)
+                cFile.ReadTextFile(System.IO.Path.Combine(txtDataFolder.Text, "sig.txt"), txtSig.Text)
             ElseIf cFile.FileExists(System.IO.Path.Combine(txtMessageStore.Text, "sig.txt")) Then
                 cFile.ReadTextFile(System.IO.Path.Combine(txtMessageStore.Text, "sig.txt"), txtSig.Text)
             End If
@@ -429,8 +429,8 @@ ErrHandler:
             DisableEditControls()
             Exit Sub
         Else
-            Account.POPID = CType(cmbPOP3.SelectedItem, clsServer).ID
-            Account.SMTPID = CType(cmbSMTP.SelectedItem, clsServer).ID
+            If cmbPOP3.SelectedItem IsNot Nothing Then Account.POPID = CType(cmbPOP3.SelectedItem, clsServer).ID
+            If cmbSMTP.SelectedItem IsNot Nothing Then Account.SMTPID = CType(cmbSMTP.SelectedItem, clsServer).ID
             Account.Title = txtAccTitle.Text
             Account.DisplayName = txtAccDisplayName.Text
             Account.ReturnAddress = txtAccReplyAddress.Text
