@@ -141,8 +141,9 @@ L0:
         End If
         Exit Sub
 
-' Errors are not logged. Any failure silently drops the remaining parts.
+' Errors are logged. Any failure drops the remaining parts.
 L0:
+        cLog.AddAction(Err, MethodBase.GetCurrentMethod)
 
     End Sub
 
@@ -183,6 +184,7 @@ L0:
         Exit Sub
 
 L0:
+        cLog.AddAction(Err, MethodBase.GetCurrentMethod)
 
     End Sub
 
@@ -319,9 +321,8 @@ L0:
 
         ' fix up dos
         If InStr(BodyText, "=2E", CompareMethod.Binary) Then
-            ' As with "=0D", the literal breaks go first so the breaks made from "=2E" survive.
-            BodyText = Replace(BodyText, vbCrLf, vbNullString)
-            BodyText = Replace(BodyText, "=2E", vbCrLf)
+            ' An encoded period becomes a literal dot; the line breaks are kept.
+            BodyText = Replace(BodyText, "=2E", ".")
         End If
 
         If InStr(BodyText, "=" & vbCrLf, CompareMethod.Binary) > 0 Then
@@ -335,8 +336,8 @@ L0:
             ElseIf InStr(1, BodyText, "Peter Sample", CompareMethod.Text) > 0 Then
                 BodyText = Replace(BodyText, "=" & vbCrLf, vbNullString)
             Else
-                ' Here only the "=" is dropped, so the soft break stays a real line break.
-                BodyText = Replace(BodyText, "=" & vbCrLf, vbCrLf)
+                ' Soft breaks are removed so the split lines are joined again.
+                BodyText = Replace(BodyText, "=" & vbCrLf, vbNullString)
             End If
         End If
 
