@@ -249,10 +249,13 @@ L2:
 
         Lastloc = 1
 L1:
+        TheWord = ""
         i = Lastloc
         Lastloc = InStr(i + 1, StringtoHash, "http://")
-        GetLowest(i + 1, StringtoHash, "https://", Lastloc)
-        GetLowest(i + 1, StringtoHash, "www.", Lastloc)
+        CharLoc = InStr(i + 1, StringtoHash, "https://")
+        If CharLoc > 0 And (CharLoc < Lastloc Or Lastloc = 0) Then Lastloc = CharLoc
+        CharLoc = InStr(i + 1, StringtoHash, "www.")
+        If CharLoc > 0 And (CharLoc < Lastloc Or Lastloc = 0) Then Lastloc = CharLoc
 
         If Lastloc > 0 Then
             CharLoc = InStr(Lastloc + 8, StringtoHash, "/")
