@@ -26,6 +26,7 @@ Module modMailSubs
         Next x
 
         frm.ShowDialog()
+        frm.Dispose()
 
         Exit Sub
 L0:
