@@ -91,6 +91,7 @@ Public Class ContactsTests
         File.WriteAllText(Csv, "Mobile Phone,e-mail address,Name,Notes,Tags" & vbCrLf &
                           "0400, dee" & Id & "@localhost ,""Dee" & Id & """,""two" & vbCrLf & "lines"",csv" & Id & vbCrLf &
                           "0500,eve" & Id & "@localhost,Eve" & Id & ",x,csv" & Id & ",extra" & vbCrLf &
+                          "0600,fay" & Id & "@localhost,""Fay" & Id & ", Ann"",x,csv" & Id & vbCrLf &
                           vbCrLf)
         Dim After = ""
         InContactsWindow(Sub(v)
@@ -102,6 +103,7 @@ Public Class ContactsTests
         Assert.DoesNotContain("Eve" & Id, After)
         Dim Fresh As New clsContacts : Fresh.LoadContacts()
         Assert.True(Fresh.ContactExists("Dee" & Id, "dee" & Id & "@localhost"))
+        Assert.True(Fresh.ContactExists("Fay" & Id & ", Ann", "fay" & Id & "@localhost"))
         Dim Dee = Fresh.Item("Dee" & Id & "dee" & Id & "@localhost")
         Assert.Equal("0400", Dee.strMobile)
         Assert.Equal("csv" & Id, Dee.strTags)

@@ -313,7 +313,10 @@ Public Class EmailTests
                  w2.ctxSend.PerformClick()
                  Assert.Contains(Messages, Function(m) m.Contains("Failed to spool message"))
                  Assert.True(w2.Visible)
+                 ' The unsent message is still being edited, so closing asks first.
+                 Messages.Clear()
                  w2.Close()
+                 Assert.Contains(Messages, Function(m) m.Contains("You will lose any changes to this message"))
              End Sub)
         Dim Raw = File.ReadAllText(CmpOutboxWith("Attach " & Id).Single())
         Assert.Matches("(?i)Content-Type: multipart/mixed", Raw)

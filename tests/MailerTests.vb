@@ -128,6 +128,12 @@ Public Class MailerTests
                  m.ctxRescanFolder.PerformClick()
                  Assert.Equal({"Unread " & Id}, MlrSubjects(m))
                  Assert.Equal(1, MlrCache(m, Folder).Count)
+
+                 ' A plain body sent as base64 is previewed decoded.
+                 File.WriteAllText(Path.Combine(Folder, "m4.eml"), MlrMsg("Di <di@localhost>", "Coded " & Id, Convert.ToBase64String(Text.Encoding.ASCII.GetBytes("gamma body " & Id)), "Content-Transfer-Encoding: base64"))
+                 m.ctxRescanFolder.PerformClick()
+                 MlrClick(m, "Coded " & Id)
+                 Assert.Contains("gamma body " & Id, m.txtMessage.Text)
              End Sub)
     End Sub
 

@@ -71,21 +71,28 @@ Public Class RulesTests
         Dim Score, WithContact, Unknown As Single
         Answer(Of frmConfirmMarkAs)(Sub(f) f.cmdYes.PerformClick())
         OnUi(Sub()
-                 Dim Col As New Collection
-                 Col.Add(Spam(1)) : Col.Add(Spam(2))
-                 Dim Marker As New clsMarkJunk
-                 Marker.MarkAsJunk(Col)
-                 Assert.True(File.Exists(Path.Combine(FILTERFOLDER, "HashTable.dat").Replace("\", "/")))
-                 fBayes.ForceRefresh()
-                 Score = fBayes.Spamminess(Spam(3), False)
-                 Dim Friend1 As New clsContact With {.strName = "Cheap Pills", .strEmail = "pills@spm" & T & ".zz" & T}
-                 Contacts.AddContact(Friend1)
+                 ' Scores are saved and read back the same under a comma decimal separator.
+                 Dim Culture = Threading.Thread.CurrentThread.CurrentCulture
+                 Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
                  Try
-                     WithContact = fBayes.Spamminess(Spam(4), False)
+                     Dim Col As New Collection
+                     Col.Add(Spam(1)) : Col.Add(Spam(2))
+                     Dim Marker As New clsMarkJunk
+                     Marker.MarkAsJunk(Col)
+                     Assert.True(File.Exists(Path.Combine(FILTERFOLDER, "HashTable.dat").Replace("\", "/")))
+                     fBayes.ForceRefresh()
+                     Score = fBayes.Spamminess(Spam(3), False)
+                     Dim Friend1 As New clsContact With {.strName = "Cheap Pills", .strEmail = "pills@spm" & T & ".zz" & T}
+                     Contacts.AddContact(Friend1)
+                     Try
+                         WithContact = fBayes.Spamminess(Spam(4), False)
+                     Finally
+                         Contacts.RemoveByKey(Friend1.strName & Friend1.strEmail)
+                     End Try
+                     Unknown = fBayes.Spamminess(Parse(ProgramFixture.Mail("Dana Friend <dana@fr" & T & ".yy" & T & ">", "lunch" & T & " plans" & T, "see you")), False)
                  Finally
-                     Contacts.RemoveByKey(Friend1.strName & Friend1.strEmail)
+                     Threading.Thread.CurrentThread.CurrentCulture = Culture
                  End Try
-                 Unknown = fBayes.Spamminess(Parse(ProgramFixture.Mail("Dana Friend <dana@fr" & T & ".yy" & T & ">", "lunch" & T & " plans" & T, "see you")), False)
              End Sub)
         Assert.True(Score >= 0.9, "trained-like mail scored " & Score)
         Assert.True(WithContact <= Score - 0.4, "known contact scored " & WithContact)
@@ -216,7 +223,7 @@ Public Class RulesTests
                   Convert.ToBase64String(Bytes, Base64FormattingOptions.InsertLineBreaks) & vbCrLf &
                   "--B" & vbCrLf & "Content-Type: text/plain; name=""q.txt""" & vbCrLf &
                   "Content-Transfer-Encoding: quoted-printable" & vbCrLf & "Content-Disposition: attachment; filename=""q.txt""" & vbCrLf & vbCrLf &
-                  "caf=E9 =FF end" & vbCrLf & "--B--" & vbCrLf
+                  "caf=E9 =FF end" & vbCrLf & "=2E one=" & vbCrLf & "line" & vbCrLf & "--B--" & vbCrLf
         Dim Folder = Path.Combine(Path.GetTempPath, "att-" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(Folder)
         Try
@@ -227,6 +234,7 @@ Public Class RulesTests
                  End Sub)
             Assert.Equal(Bytes, File.ReadAllBytes(Path.Combine(Folder, "all.bin")))
             Assert.Equal(New Byte() {&H63, &H61, &H66, &HE9, &H20, &HFF, &H20, &H65, &H6E, &H64}, File.ReadAllBytes(Path.Combine(Folder, "q.txt")).Take(10).ToArray())
+            Assert.EndsWith("end" & vbCrLf & ". oneline", Text.Encoding.ASCII.GetString(File.ReadAllBytes(Path.Combine(Folder, "q.txt"))))
         Finally
             Directory.Delete(Folder, True)
         End Try

@@ -50,6 +50,7 @@ Public Class SearchTests
                  s.txtKB.Text = "" : s.chkSubfolders.Checked = False
                  s.cmdSearch.PerformClick()
                  Assert.Equal({"plum"}, Found(s))
+                 Assert.Equal("Search Complete. Results listed below.", s.tssStatus.Text)
                  s.Close()
              End Sub)
     End Sub
