@@ -1,4 +1,4 @@
-' Archive and import from the mailer's Settings drop-down (jobs 75-77): archive old read mail, zip an archive year, import .eml files.
+' Archive and import from the mailer's Settings drop-down: archive old read mail, zip an archive year, import .eml files.
 Imports System.Windows.Forms
 
 <Collection("Program")>
@@ -24,9 +24,9 @@ Public Class ArchiveTests
         WaitFor(Function() m.ListView1.Items.Cast(Of ListViewItem).Any(Function(li) li.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text.Contains(Text))))
     End Sub
 
-    ' Job 75: "Archive Now" moves read mail received before the cut-off into Archive\Y<yyyy>\<yyyy>M<MM>
-    ' (sent mail into "… Sent Items"; mail without a receive date by its Date, comment and all, issues 16
-    ' and 20); unread mail stays.
+    ' "Archive Now" moves read mail received before the cut-off into Archive\Y<yyyy>\<yyyy>M<MM>
+    ' (sent mail into "… Sent Items"; mail without a receive date by its Date, comment and all);
+    ' unread mail stays.
     <Fact>
     Public Sub ArchiveMovesOldReadMailIntoDatedFolders()
         Dim Id = CfgUnique()
@@ -54,9 +54,9 @@ Public Class ArchiveTests
         File.Delete(Path.Combine(INBOXFOLDER, Id & "u.eml"))
     End Sub
 
-    ' Job 76: "Zip Now" packs each month folder of the chosen year into <month>.zip and erases the
+    ' "Zip Now" packs each month folder of the chosen year into <month>.zip and erases the
     ' loose files; a second run adds new files to the zip; the zipped mail stays readable and the
-    ' mailer lists it (issue 16).
+    ' mailer lists it.
     <Fact>
     Public Sub ZipPacksAYearsMonthsAndTheMailStaysReadable()
         Dim Id = CfgUnique(), Month = Path.Combine(ARCHIVEFOLDER, "Y2014", "2014M05")
@@ -90,7 +90,7 @@ Public Class ArchiveTests
         WaitListed(m, "2014m05", Id & " two")
     End Sub
 
-    ' Job 77 (and issue 9): "Import mail" copies the unread .eml files of the source folder and its
+    ' "Import mail" copies the unread .eml files of the source folder and its
     ' subfolders into M\Imported, and after Exit the mailer rescans, so they are listed there.
     <Fact>
     Public Sub ImportCopiesUnreadMailAndTheMailerListsIt()

@@ -1,4 +1,4 @@
-' Tests of contacts (frmContacts, frmContact, clsContacts; jobs 72, 73): add, edit, filter, delete, save/load, CSV import.
+' Tests of contacts (frmContacts, frmContact, clsContacts): add, edit, filter, delete, save/load, CSV import.
 Imports System.Windows.Forms
 
 <Collection("Program")>
@@ -34,9 +34,9 @@ Public Class ContactsTests
         If Failure IsNot Nothing Then Throw New Exception(Failure.ToString, Failure)
     End Sub
 
-    ' Job 72: Add, Edit (a new e-mail changes the key), tag filter, Delete; each change is saved
-    ' and a fresh load finds the contact by ContactExists (issue 6); the window is usable after the
-    ' contact editor (issue 16).
+    ' Add, Edit (a new e-mail changes the key), tag filter, Delete; each change is saved
+    ' and a fresh load finds the contact by ContactExists; the window is usable after the
+    ' contact editor.
     <Fact>
     Public Sub AddEditFilterDeleteAndReload()
         Dim Id = Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -82,7 +82,7 @@ Public Class ContactsTests
         Assert.False(Again.ContactExists(Name, Mail2))
     End Sub
 
-    ' Job 73: Import reads a CSV by its header names (any order, case, unknown columns ignored),
+    ' Import reads a CSV by its header names (any order, case, unknown columns ignored),
     ' clears quotes (a quoted line break stays in its record), skips rows of the wrong width.
     <Fact>
     Public Sub ImportContactsFromCsv()

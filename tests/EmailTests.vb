@@ -1,4 +1,4 @@
-' Tests of the message window (frmEmail): read, reply, print, compose/spool/send, contacts pick, attach, templates, snippets, shortcuts, cut/copy/paste (jobs 55-63).
+' Tests of the message window (frmEmail): read, reply, print, compose/spool/send, contacts pick, attach, templates, snippets, shortcuts, cut/copy/paste.
 Imports System.Windows.Forms
 Imports System.Reflection
 
@@ -99,9 +99,9 @@ End Module
 <Collection("Program")>
 Public Class EmailTests
 
-    ' Job 55: a stored message opens read-only in its own window; Reply (button) turns the same
+    ' A stored message opens read-only in its own window; Reply (button) turns the same
     ' window into a composer to the Reply-To address, quoting the body line by line, "Re:" subject,
-    ' In-Reply-To, without the original's attachment; the sent reply carries In-Reply-To (issue 15).
+    ' In-Reply-To, without the original's attachment; the sent reply carries In-Reply-To.
     <Fact>
     Public Sub ReadMessageThenReplyFromTheReader()
         ProgramFixture.ClearServers()
@@ -143,7 +143,7 @@ Public Class EmailTests
         Assert.Matches("wrote: \r?\n\r?\n> first line", Sent)
     End Sub
 
-    ' Job 56: Print hands an HTML report with From, Subject and the body to the desktop's opener.
+    ' Print hands an HTML report with From, Subject and the body to the desktop's opener.
     <Fact>
     Public Sub PrintHandsTheReportToTheOpener()
         Dim Id = Guid.NewGuid.ToString("N")
@@ -170,7 +170,7 @@ Public Class EmailTests
         End Try
     End Sub
 
-    ' Job 57: New Mail → fill To/CC/Subject/body → Send spools <acct>_outbound_<n>.eml with the
+    ' New Mail → fill To/CC/Subject/body → Send spools <acct>_outbound_<n>.eml with the
     ' headers; the scanner's Send Outbound uploads it to SMTP and it moves to Sent Items.
     <Fact>
     Public Sub ComposeSpoolAndSend()
@@ -207,7 +207,7 @@ Public Class EmailTests
         Assert.Contains(Directory.GetFiles(SENTITEMSFOLDER, "*.eml"), Function(s) File.ReadAllText(s).Contains("Body " & Id))
     End Sub
 
-    ' Job 57 rules: Send refuses an empty To; closing an untouched draft asks nothing, a changed
+    ' Send refuses an empty To; closing an untouched draft asks nothing, a changed
     ' one asks "You will lose any changes…".
     <Fact>
     Public Sub SendChecksAndClosingADraft()
@@ -232,7 +232,7 @@ Public Class EmailTests
              End Sub)
     End Sub
 
-    ' Job 58: the To and CC pick buttons fill from the contacts select form: one contact gives
+    ' The To and CC pick buttons fill from the contacts select form: one contact gives
     ' "Name <email>" in To, several go to CC as "a;b", a CC pick is appended with ";".
     <Fact>
     Public Sub PickRecipientsFromContacts()
@@ -277,7 +277,7 @@ Public Class EmailTests
              End Sub)
     End Sub
 
-    ' Job 59: files dropped on the list are attached, Delete removes the selected one, and the
+    ' Files dropped on the list are attached, Delete removes the selected one, and the
     ' spooled message carries the rest as MIME parts; a missing file makes spooling fail.
     <Fact>
     Public Sub AttachRemoveAndSpoolAttachments()
@@ -328,7 +328,7 @@ Public Class EmailTests
         For Each s In CmpOutboxWith(Id) : File.Delete(s) : Next
     End Sub
 
-    ' Job 60: Templates guesses the template whose name shares most subject words; OK inserts its
+    ' Templates guesses the template whose name shares most subject words; OK inserts its
     ' body, sets its subject and attaches its file; Save writes subject:/attachment: lines.
     <Fact>
     Public Sub ResponseTemplatesGuessInsertAndSave()
@@ -369,7 +369,7 @@ Public Class EmailTests
         Assert.Equal("subject:Saved subject" & vbCrLf & "attachment:file.pdf" & vbCrLf & "Saved body", File.ReadAllText(Saved))
     End Sub
 
-    ' Job 61: snippets from Snippets.txt ("Folder\Title, text", ^m = new line, # skipped) fill the
+    ' Snippets from Snippets.txt ("Folder\Title, text", ^m = new line, # skipped) fill the
     ' menu and insert at the caret; Create from Selection appends a line; Reload reads new lines.
     <Fact>
     Public Sub SnippetsInsertCreateAndReload()
@@ -405,8 +405,8 @@ Public Class EmailTests
         Assert.Contains(Id & "\Mine,Start.", File.ReadAllText(SNIPPETSFILE.Replace("\", "/")))
     End Sub
 
-    ' Job 62: Edit Shortcuts saves the boxes; Alt+0 and Alt+3 in the body insert the saved texts
-    ' (issue 9: the Alt+0 box is "Shortcut_10"); Ctrl+S inserts the default signature.
+    ' Edit Shortcuts saves the boxes; Alt+0 and Alt+3 in the body insert the saved texts
+    ' (the Alt+0 box is "Shortcut_10"); Ctrl+S inserts the default signature.
     <Fact>
     Public Sub ShortcutKeysAndSignature()
         Dim Id = Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -428,7 +428,7 @@ Public Class EmailTests
              End Sub)
     End Sub
 
-    ' Job 63: with espeak-ng present the read-aloud items show; Cut removes the selection into the
+    ' With espeak-ng present the read-aloud items show; Cut removes the selection into the
     ' clipboard, Paste puts it back at the caret; in a reader Cut only copies.
     <Fact>
     Public Sub ReadAloudItemsAndCutCopyPaste()

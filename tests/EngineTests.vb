@@ -8,7 +8,7 @@ Public Class EngineTests
         Return String.Join(vbCrLf, L) & vbCrLf
     End Function
 
-    ' Folded and RFC 2047 headers, nested multipart with QP text, HTML and a base64 attachment (jobs 9-16, 33, 55 read mail this way).
+    ' Folded and RFC 2047 headers, nested multipart with QP text, HTML and a base64 attachment, as the scanner and the mailer read mail.
     <Fact>
     Public Sub ParsesFoldedEncodedHeadersAndMultipart()
         Dim Raw = Lines("From: =?utf-8?Q?J=C3=B6rg_M=C3=BCller?= <joerg@example.com>",
@@ -62,7 +62,7 @@ Public Class EngineTests
         Assert.Equal("Café€ 10", h.Subject)
     End Sub
 
-    ' Job 57: frmEmail's send builds a clsMessage and spools it through clsSendmailWrapperNew/clsSpool; job 13 reads it back with ReadFullMessage.
+    ' frmEmail's send builds a clsMessage and spools it through clsSendmailWrapperNew/clsSpool; ReadFullMessage reads it back.
     <Fact>
     Public Sub SpooledMessageReadsBackWithItsAttachment()
         Dim Tag = Guid.NewGuid.ToString("N")
@@ -109,7 +109,7 @@ Public Class EngineTests
         End Try
     End Sub
 
-    ' Jobs 30/31/38: SaveMessage keeps the X- flags and tags; ReadMessageHeader reads them; a header-only save keeps the body.
+    ' SaveMessage keeps the X- flags and tags; ReadMessageHeader reads them; a header-only save keeps the body.
     <Fact>
     Public Sub SaveMessageKeepsFlagsAndReadMessageHeaderReadsThem()
         Dim Folder = Path.Combine(Path.GetTempPath, "flags-" & Guid.NewGuid.ToString("N"))
@@ -143,7 +143,7 @@ Public Class EngineTests
         End Try
     End Sub
 
-    ' Jobs 1/65: servers and accounts saved and loaded again; a deleted server leaves its accounts with ID -1 (as frmSettings sets it).
+    ' Servers and accounts saved and loaded again; a deleted server leaves its accounts with ID -1 (as frmSettings sets it).
     <Fact>
     Public Sub AccountsAndServersSaveAndLoad()
         OnUi(Sub()

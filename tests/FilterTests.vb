@@ -1,4 +1,4 @@
-' Filter rule editor and Bayes settings (jobs 68-71): rules saved and loaded back, reorder, find, import/export, thresholds, subject blacklist.
+' Filter rule editor and Bayes settings: rules saved and loaded back, reorder, find, import/export, thresholds, subject blacklist.
 Imports System.Windows.Forms
 
 <Collection("Program")>
@@ -38,7 +38,7 @@ Public Class FilterTests
         End Get
     End Property
 
-    ' Job 68 and issue 6: a rule made in the download-rules editor (scanner Filters drop-down) is
+    ' A rule made in the download-rules editor (scanner Filters drop-down) is
     ' written to Rules.txt, and a filter set loaded from that file applies it.
     <Fact>
     Public Sub ServerRuleIsSavedAndLoadedBackIntoTheFilters()
@@ -65,7 +65,7 @@ Public Class FilterTests
         Assert.DoesNotContain(Name, Names(RulesFile))
     End Sub
 
-    ' Job 68 (issue 16): "Edit Filter '<name>'" on a scanned message opens the editor on that filter.
+    ' "Edit Filter '<name>'" on a scanned message opens the editor on that filter.
     <Fact>
     Public Sub EditThisFilterFromTheScannerShowsIt()
         Dim T = ScanMarker(), Shown = ""
@@ -83,8 +83,8 @@ Public Class FilterTests
         Assert.Equal("Drop " & T & "|Drop " & T, Shown)
     End Sub
 
-    ' Job 68: reorder (Top/Bottom) is saved at once; Duplicate saves a copy; Find/Next walk the
-    ' matching names; a changed rule field (issue 9) counts as an unsaved change.
+    ' Reorder (Top/Bottom) is saved at once; Duplicate saves a copy; Find/Next walk the
+    ' matching names; a changed rule field counts as an unsaved change.
     <Fact>
     Public Sub RulesAreReorderedDuplicatedFoundAndChangesNoticed()
         Dim Marker = CfgUnique(), A = Marker & "a", B = Marker & "b", C = Marker & "c"
@@ -122,8 +122,8 @@ Public Class FilterTests
              End Sub)
     End Sub
 
-    ' Job 69: File > Export writes the set to the chosen file; File > Import merges only the
-    ' filters whose names are new, saves the set and lists it (issue 16).
+    ' File > Export writes the set to the chosen file; File > Import merges only the
+    ' filters whose names are new, saves the set and lists it.
     <Fact>
     Public Sub FiltersAreExportedAndImportedWithoutDuplicates()
         Dim Old = CfgUnique(), [New] = CfgUnique()
@@ -162,7 +162,7 @@ Public Class FilterTests
         End Try
     End Sub
 
-    ' Job 70: the Bayes window (scanner Filters button) stores the chosen thresholds on OK;
+    ' The Bayes window (scanner Filters button) stores the chosen thresholds on OK;
     ' "Reset To Defaults" brings back 0.99/0.7/12/2, also when OK follows.
     <Fact>
     Public Sub BayesThresholdsAreSavedAndReset()
@@ -186,7 +186,7 @@ Public Class FilterTests
              End Sub)
     End Sub
 
-    ' Job 71: "Edit Blacklist" hands F\BlacklistedWords.txt to the editor; a subject holding a
+    ' "Edit Blacklist" hands F\BlacklistedWords.txt to the editor; a subject holding a
     ' listed word's letters in order scores 0.99, the letters out of order do not.
     <Fact>
     Public Sub SubjectBlacklistScoresSubjectsWithTheWordsLetters()

@@ -1,4 +1,4 @@
-' Life cycle and frmMain's non-mail jobs: .eml hand-over (2), auto scan (3), update checks (5, 29), chime/speech and Silent (6), quit (7), tray (8), mailer switch (24), help/web (27), register (28), log (30).
+' Life cycle and frmMain's non-mail jobs: .eml hand-over, auto scan, update checks, chime/speech and Silent, quit, tray, mailer switch, help/web, register, log.
 Imports System.Diagnostics
 Imports System.Windows.Forms
 Imports SJVars.clsShared
@@ -71,7 +71,7 @@ Public Class LifeTests
         End Sub
     End Class
 
-    ' Job 2: a second copy leaves the file name in runme.dat; the runner timer opens it in a reader
+    ' A second copy leaves the file name in runme.dat; the runner timer opens it in a reader
     ' window and erases runme.dat (quotes are stripped, a missing file opens nothing).
     <Fact>
     Public Sub RunnerFileOpensTheMessageInAReader()
@@ -99,7 +99,7 @@ Public Class LifeTests
         End Try
     End Sub
 
-    ' Job 3: with ScanOnStart, a finished scan arms the timer for DELAY seconds ("Next scan: n"),
+    ' With ScanOnStart, a finished scan arms the timer for DELAY seconds ("Next scan: n"),
     ' and the timer's own scan reaches the server; with ScanOnStart off it is not armed again.
     <Fact>
     Public Sub AutoScanCountsDownAndScansTheServer()
@@ -127,7 +127,7 @@ Public Class LifeTests
         End Try
     End Sub
 
-    ' Job 5: the timed check (5 s after start) asks the web folder set in UpdateBaseURL and reports
+    ' The timed check (5 s after start) asks the web folder set in UpdateBaseURL and reports
     ' a newer version without a window; it does not ask again within the week, nor when switched off.
     <Fact>
     Public Sub AutomaticUpdateCheckRunsWeeklyUnlessSwitchedOff()
@@ -162,7 +162,7 @@ Public Class LifeTests
         End Using
     End Sub
 
-    ' Job 29: "Check for Update" shows the updater: no new version, then a newer one whose
+    ' "Check for Update" shows the updater: no new version, then a newer one whose
     ' installer is downloaded into the settings folder and kept to run on exit; the beta check
     ' uses the beta version text and installer.
     <Fact>
@@ -204,7 +204,7 @@ Public Class LifeTests
         End Using
     End Sub
 
-    ' Job 6 (issue 9): the tray's Silent item flips AUDIO and its tick; a scan that finds new mail
+    ' The tray's Silent item flips AUDIO and its tick; a scan that finds new mail
     ' speaks the count only while not silent.
     <Fact>
     Public Sub SilentItemTogglesAudioAndTheScanSpeaksOnlyWhenNotSilent()
@@ -252,7 +252,7 @@ Public Class LifeTests
         End Try
     End Sub
 
-    ' Job 7, run in a child process (ExitProg ends the process): the tray's Quit saves yMail.ini with
+    ' Run in a child process (ExitProg ends the process): the tray's Quit saves yMail.ini with
     ' the window settings, writes the log and ends the process.
     <Fact>
     Public Sub QuitChild()
@@ -304,7 +304,7 @@ Public Class LifeTests
         End Try
     End Sub
 
-    ' Job 8: Close hides the scanner to the tray with the tray notice (until its box is ticked);
+    ' Close hides the scanner to the tray with the tray notice (until its box is ticked);
     ' the tray's Show brings back the window in use (the mailer once it is loaded).
     <Fact>
     Public Sub CloseHidesToTrayAndTrayShowRestores()
@@ -342,7 +342,7 @@ Public Class LifeTests
         End Try
     End Sub
 
-    ' Job 24: the Mailer button hides the scanner and shows the loaded mailer.
+    ' The Mailer button hides the scanner and shows the loaded mailer.
     <Fact>
     Public Sub MailerButtonSwitchesToTheMailer()
         Answer(Of frmHint)(Sub(h) h.cmdOK.PerformClick())
@@ -359,7 +359,7 @@ Public Class LifeTests
              End Sub)
     End Sub
 
-    ' Jobs 27 and 30: Help, the web page and the log file go to the desktop's opener; About opens.
+    ' Help, the web page and the log file go to the desktop's opener; About opens.
     <Fact>
     Public Sub HelpWebPageAndAboutOpen()
         Dim Opened = Path.GetTempFileName
@@ -399,7 +399,7 @@ Public Class LifeTests
         End Try
     End Sub
 
-    ' Job 28: the dialog stores what was typed; the check still refuses, so the title keeps one
+    ' The dialog stores what was typed; the check still refuses, so the title keeps one
     ' "(Unregistered Version)".
     <Fact>
     Public Sub RegisterStoresTheEntryButTheCheckRefuses()

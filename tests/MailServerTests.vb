@@ -1,10 +1,10 @@
-' Issue 5 error paths of the POP3 and SMTP clients as the scanner shows them: wrong password, refused connection (check and send).
+' Error paths of the POP3 and SMTP clients as the scanner shows them: wrong password, refused connection (check and send).
 Imports System.Windows.Forms
 
 <Collection("Program")>
 Public Class MailServerTests
 
-    ' Issue 5 / job 9: a wrong POP3 password comes back as the server's -ERR reply in the status bar and on the account row.
+    ' A wrong POP3 password comes back as the server's -ERR reply in the status bar and on the account row.
     <Fact>
     Public Sub WrongPop3PasswordShowsTheServerReply()
         Dim Old = ScanSetServer(True, ProgramFixture.POP3Port, "wrong")
@@ -19,7 +19,7 @@ Public Class MailServerTests
         End Try
     End Sub
 
-    ' Issue 5 / job 9: a refused POP3 connection is reported, and the next check works again.
+    ' A refused POP3 connection is reported, and the next check works again.
     <Fact>
     Public Sub RefusedPop3ConnectionIsReported()
         Dim Old = ScanSetServer(True, ScanClosedPort(), "secret")
@@ -38,7 +38,7 @@ Public Class MailServerTests
         OnUi(Sub() Assert.Equal("No messages", ScanAccountStatus()))
     End Sub
 
-    ' Issue 5 / job 13: a refused SMTP connection shows message boxes, and the message stays in the Outbox.
+    ' A refused SMTP connection shows message boxes, and the message stays in the Outbox.
     <Fact>
     Public Sub RefusedSmtpConnectionKeepsTheOutbox()
         Dim T = ScanMarker()

@@ -1,4 +1,4 @@
-' Tests of the mailer window's other jobs: attachments, junk, drag-and-drop, server list, canned reply, forward, view source, export, suggestions, split, folders, mail merge, dupes, inbox filters (jobs 33, 35, 37, 40, 41, 43-53).
+' Tests of the mailer window's other jobs: attachments, junk, drag-and-drop, server list, canned reply, forward, view source, export, suggestions, split, folders, mail merge, dupes, inbox filters.
 Imports System.Windows.Forms
 Imports System.Reflection
 Imports System.Text.RegularExpressions
@@ -20,7 +20,7 @@ Public Class MailerMoreTests
         End Try
     End Function
 
-    ' Job 33: a message's attachments are offered on the attachment button (with "Save All" for more
+    ' A message's attachments are offered on the attachment button (with "Save All" for more
     ' than one); "Save all attachments" writes them to A and opens that folder.
     <Fact>
     Public Sub AttachmentsAreOfferedAndSavedToTheAttachmentsFolder()
@@ -44,7 +44,7 @@ Public Class MailerMoreTests
         Assert.Equal(New Byte() {1, 2, 3, 250}, File.ReadAllBytes(Path.Combine(ATTACHMENTSFOLDER, "b" & Id & ".bin")))
     End Sub
 
-    ' Job 35: "Junk" asks first; No trains nothing, Yes adds the message to the filter's junk table.
+    ' "Junk" asks first; No trains nothing, Yes adds the message to the filter's junk table.
     <Fact>
     Public Sub MarkingStoredMailAsJunkTrainsTheFilterAfterYes()
         Dim Id = MlrId()
@@ -71,9 +71,9 @@ Public Class MailerMoreTests
              End Sub)
     End Sub
 
-    ' Job 37: dropping a listed message on another folder's node moves the file there (unread stays
+    ' Dropping a listed message on another folder's node moves the file there (unread stays
     ' unread), takes it out of the source list and moves the unread count with it; a drag over Sent
-    ' Items is refused (issue 14).
+    ' Items is refused.
     <Fact>
     Public Sub DroppingAMessageOnAFolderMovesIt()
         Dim Id = MlrId()
@@ -102,7 +102,7 @@ Public Class MailerMoreTests
              End Sub)
     End Sub
 
-    ' Jobs 40/41: the mailer's Scan runs the scanner's check and fills the mailer's server list,
+    ' The mailer's Scan runs the scanner's check and fills the mailer's server list,
     ' which sorts by a clicked column; "Download copy to Inbox" on a server row saves that message
     ' in the Inbox.
     <Fact>
@@ -116,7 +116,7 @@ Public Class MailerMoreTests
         OnUi(Sub() m.cmdScan.PerformClick())
         WaitFor(Function() Row() IsNot Nothing, 60)
         Pump(500)
-        ' Two clicks on the Subject column's header sort the rows one way, then the other (issue 14).
+        ' Two clicks on the Subject column's header sort the rows one way, then the other.
         Dim Subjects = Function() String.Join(",", m.ListServerMail.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(3).Text).Where(Function(s) s.Contains(Id)))
         Dim Orders As New List(Of String)
         For Click = 1 To 2
@@ -136,7 +136,7 @@ Public Class MailerMoreTests
         WaitFor(Function() MlrFilesWith(INBOXFOLDER, "Subject: OnServer " & Id).Count = 1, 60)
     End Sub
 
-    ' Jobs 43/44: "Reply With" spools a canned reply at once and marks the original read and replied;
+    ' "Reply With" spools a canned reply at once and marks the original read and replied;
     ' "Forward Inline" quotes the original, "Forward as Attachment" attaches its file and spools it.
     <Fact>
     Public Sub CannedReplyAndForwards()
@@ -162,7 +162,7 @@ Public Class MailerMoreTests
                  Assert.Contains("Original Subject: Thanks " & Id, Fw(0).TB1.Lines)
                  Assert.Contains("donated " & Id, Fw(0).TB1.Text)
                  Assert.Contains("m1.eml", String.Join(" ", Fw(1).lstAttach.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & CStr(i.Tag))))
-                 ' Both are from the first active account, and the attached file is spooled (issue 14).
+                 ' Both are from the first active account, and the attached file is spooled.
                  Assert.All(Fw, Sub(f) Assert.Equal(cAccounts.Account(cAccounts.FirstActiveID).Title, f.cmbFrom.Text))
                  Fw(1).txtTo.Text = "bob@localhost"
                  Fw(1).txtSubject.Text = "Fwd " & Id
@@ -175,7 +175,7 @@ Public Class MailerMoreTests
         Assert.Contains(Enumerable.Range(1, Fwd.MimePartCount), Function(i) Fwd.MimePart(i).Filename = "m1.eml")
     End Sub
 
-    ' Job 45: "View message source" hands the message file to Notepad (the stand-in logs its text).
+    ' "View message source" hands the message file to Notepad (the stand-in logs its text).
     <Fact>
     Public Sub ViewSourceOpensTheFileInNotepad()
         Dim Id = MlrId()
@@ -189,7 +189,7 @@ Public Class MailerMoreTests
         Assert.Contains("m1.eml", Log)
     End Sub
 
-    ' Jobs 46/47: "Add to Contacts" keeps a new sender after the editor's Save and drops it after
+    ' "Add to Contacts" keeps a new sender after the editor's Save and drops it after
     ' Cancel; a known contact keeps its other fields through both. "Export all email addresses"
     ' writes each selected sender's address to the chosen file.
     <Fact>
@@ -229,10 +229,10 @@ Public Class MailerMoreTests
              End Sub)
     End Sub
 
-    ' Job 48: a "name,folder" line of SuggestionFiles.txt becomes a menu item (as the mailer's Load
+    ' A "name,folder" line of SuggestionFiles.txt becomes a menu item (as the mailer's Load
     ' builds it); clicking it appends the sender and text to that file, marks the message read and
     ' replied and opens a reply with the suggestion header for that program; a second click adds
-    ' nothing and opens no second reply. A message without a Message-ID is filed each time (issue 20).
+    ' nothing and opens no second reply. A message without a Message-ID is filed each time.
     <Fact>
     Public Sub SuggestionIsFiledAndAReplyPrepared()
         Dim Id = MlrId()
@@ -282,7 +282,7 @@ Public Class MailerMoreTests
         End Try
     End Sub
 
-    ' Job 49: text selected in the preview is moved into a new "PART:" copy of the message in the
+    ' Text selected in the preview is moved into a new "PART:" copy of the message in the
     ' same folder, which is listed.
     <Fact>
     Public Sub SelectedTextBecomesAPartMessage()
@@ -303,7 +303,7 @@ Public Class MailerMoreTests
              End Sub)
     End Sub
 
-    ' Job 50: "Create new folder" (frmNewFolder answered) makes the folder and its tree node; "Delete
+    ' "Create new folder" (frmNewFolder answered) makes the folder and its tree node; "Delete
     ' selected folder" refuses a folder holding messages and erases an empty one and its node.
     <Fact>
     Public Sub FoldersAreCreatedAndDeleted()
@@ -332,7 +332,7 @@ Public Class MailerMoreTests
              End Sub)
     End Sub
 
-    ' Job 51: mail merge spools one message per data row with a valid address, fields and subject
+    ' Mail merge spools one message per data row with a valid address, fields and subject
     ' filled in, and reports the invalid row.
     <Fact>
     Public Sub MailMergeSpoolsOneMessagePerRow()
@@ -362,7 +362,7 @@ Public Class MailerMoreTests
         End Try
     End Sub
 
-    ' Job 52: "Select earliest messages with identical sender" selects the earlier of two messages
+    ' "Select earliest messages with identical sender" selects the earlier of two messages
     ' from one sender and nothing else (not two with one subject from different senders); "Select
     ' emails listed on clipboard" selects that sender's.
     <Fact>
@@ -388,7 +388,7 @@ Public Class MailerMoreTests
              End Sub)
     End Sub
 
-    ' Job 53: "Apply Inbox filters" runs the inbox rules over the mail in the Inbox: a "move to folder"
+    ' "Apply Inbox filters" runs the inbox rules over the mail in the Inbox: a "move to folder"
     ' rule moves the matching message (still unread) into that folder, new in the tree, and leaves
     ' the others.
     <Fact>

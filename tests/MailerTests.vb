@@ -1,4 +1,4 @@
-' Tests of the mailer window (frmMailer) as frmMain opens it: folders listed from their caches, preview, marking, delete, tags/search, unread-only, reply, switching back (jobs 31, 32, 34, 36, 38, 39, 42, 54).
+' Tests of the mailer window (frmMailer) as frmMain opens it: folders listed from their caches, preview, marking, delete, tags/search, unread-only, reply, switching back.
 Imports System.Windows.Forms
 Imports System.Reflection
 
@@ -94,7 +94,7 @@ End Module
 <Collection("Program")>
 Public Class MailerTests
 
-    ' Job 31/32 (issue 8): a folder's messages are listed from its cache (unread in bold, count on the
+    ' A folder's messages are listed from its cache (unread in bold, count on the
     ' node); the tree's "Rescan" and the list's "Rescan Folder" bring it in line with the disk;
     ' clicking a row previews its body.
     <Fact>
@@ -118,7 +118,7 @@ Public Class MailerTests
                  MlrClick(m, "Unread " & Id)
                  Assert.Contains("alpha body " & Id, m.txtMessage.Text)
 
-                 ' The tree's Rescan (issue 14) and the list's "Rescan Folder" bring the list in line with the disk.
+                 ' The tree's Rescan and the list's "Rescan Folder" bring the list in line with the disk.
                  File.Delete(Path.Combine(Folder, "m2.eml"))
                  File.WriteAllText(Path.Combine(Folder, "m3.eml"), MlrMsg("Cy <cy@localhost>", "New " & Id, "x"))
                  m.RescanToolStripMenuItem.PerformClick()
@@ -137,7 +137,7 @@ Public Class MailerTests
              End Sub)
     End Sub
 
-    ' Job 34 (issue 8): marking read/unread rewrites the file's X-Message-Read, the cache entry and the
+    ' Marking read/unread rewrites the file's X-Message-Read, the cache entry and the
     ' node's count; replied and high priority go to the file, the cache and the row's icon.
     <Fact>
     Public Sub MarkingChangesFileCacheAndNodeCount()
@@ -181,7 +181,7 @@ Public Class MailerTests
              End Sub)
     End Sub
 
-    ' Job 36 (issue 8): Delete moves the message to Deleted, saved as read, with a "_1" name when the
+    ' Delete moves the message to Deleted, saved as read, with a "_1" name when the
     ' name is taken there, and takes it off the folder's count; Delete inside Deleted erases it.
     <Fact>
     Public Sub DeleteMovesToDeletedThenErases()
@@ -216,7 +216,7 @@ Public Class MailerTests
         End Try
     End Sub
 
-    ' Job 38 (issue 8): the tag filter and the search string narrow the list (each applied by its
+    ' The tag filter and the search string narrow the list (each applied by its
     ' timer after typing); "X" clears the search. "Add Tags" tags all selected messages.
     <Fact>
     Public Sub TagFilterAndSearchStringNarrowTheList()
@@ -235,7 +235,7 @@ Public Class MailerTests
             WaitFor(Function() MlrSubjects(m).SequenceEqual({"Work " & Id}))
             OnUi(Sub() m.cmbTags.Text = "")
             WaitFor(Function() m.ListView1.Items.Count = 3)
-            ' The search box is wide enough to be clicked (issue 14).
+            ' The search box is wide enough to be clicked.
             OnUi(Sub()
                      Assert.True(m.txtSearchString.Control.Width > 20)
                      m.txtSearchString.Text = "zebra " & Id
@@ -292,7 +292,7 @@ Public Class MailerTests
         Return Parent.Controls.Cast(Of Control).SelectMany(Function(c) {c}.Concat(CfgAll(c))).ToList()
     End Function
 
-    ' Job 39 (issue 8): "unread only" writes ShowUnreadOnly.tag and lists only unread messages; a second
+    ' "unread only" writes ShowUnreadOnly.tag and lists only unread messages; a second
     ' click removes the tag and lists all again.
     <Fact>
     Public Sub UnreadOnlyListsOnlyUnread()
@@ -313,7 +313,7 @@ Public Class MailerTests
              End Sub)
     End Sub
 
-    ' Job 42 (issue 8): Reply opens a composer ("Re:", quoted body, to the sender); sending it spools
+    ' Reply opens a composer ("Re:", quoted body, to the sender); sending it spools
     ' the reply to the Outbox and, through SavedReply, marks the original replied in its file (body
     ' unchanged), the cache and the row's icon.
     <Fact>
@@ -342,7 +342,7 @@ Public Class MailerTests
         Assert.Single(MlrFilesWith(OUTBOXFOLDER, "Subject: Re: Ask " & Id))
     End Sub
 
-    ' Job 54: "Scanner" hides the mailer and shows the scanner; the window's X only hides the mailer.
+    ' "Scanner" hides the mailer and shows the scanner; the window's X only hides the mailer.
     <Fact>
     Public Sub ScannerButtonAndCloseBoxHideTheMailer()
         Dim m = MlrMailer()

@@ -1,4 +1,4 @@
-' Reminders (jobs 4, 25, 26): delayed start and day change, the reminders window, reminder mail, the event lists.
+' Reminders: delayed start and day change, the reminders window, reminder mail, the event lists.
 Imports System.Windows.Forms
 Imports SJVars.clsShared
 
@@ -45,7 +45,7 @@ Public Class ReminderTests
              End Sub)
     End Sub
 
-    ' Job 4: the delayed start scans the events into the header pane and enables the reminders
+    ' The delayed start scans the events into the header pane and enables the reminders
     ' button; on a new day the midnight timer scans them again.
     <Fact>
     Public Sub DelayedStartAndANewDayRescanTheEvents()
@@ -70,7 +70,7 @@ Public Class ReminderTests
         End Try
     End Sub
 
-    ' Job 25: the Reminders button and the tray's Reminders item show the reminders window with
+    ' The Reminders button and the tray's Reminders item show the reminders window with
     ' the events file; its Close only hides it.
     <Fact>
     Public Sub RemindersButtonAndTrayItemShowTheWindow()
@@ -94,7 +94,7 @@ Public Class ReminderTests
         End Try
     End Sub
 
-    ' Job 26 (issue 7): saving the list saves yMail.ini (RMP_SaveSettings); an event due today with
+    ' Saving the list saves yMail.ini (RMP_SaveSettings); an event due today with
     ' addresses is spooled in the Outbox as <acct>_outbound_<n>.eml and uploaded: the first address
     ' is To, the rest CC.
     <Fact>
@@ -131,7 +131,7 @@ Public Class ReminderTests
         End Try
     End Sub
 
-    ' Job 26: today's and upcoming events reach the header pane; all events not yet past reach the
+    ' Today's and upcoming events reach the header pane; all events not yet past reach the
     ' mailer's event list, padded days left, coloured by nearness and sorted.
     <Fact>
     Public Sub EventsReachTheHeaderPaneAndTheMailersList()

@@ -10,7 +10,7 @@ Public Class RulesTests
         Return m
     End Function
 
-    ' Jobs 20/21/41: block and unblock sender, domain, recipient, recipient domain, ignore; the download filter's verdict follows.
+    ' Block and unblock sender, domain, recipient, recipient domain, ignore; the download filter's verdict follows.
     <Fact>
     Public Sub BlockAndIgnoreListsDecideTheFilterVerdict()
         Dim T = Guid.NewGuid.ToString("N").Substring(0, 10)
@@ -60,7 +60,7 @@ Public Class RulesTests
              End Sub)
     End Sub
 
-    ' Jobs 18/19/35: marking mail as junk (clsMarkJunk, confirmed) trains the Bayes tables; like mail then scores high, unknown mail low, a known contact gets leeway.
+    ' Marking mail as junk (clsMarkJunk, confirmed) trains the Bayes tables; like mail then scores high, unknown mail low, a known contact gets leeway.
     <Fact>
     Public Sub JunkTrainingMakesLikeMailScoreHigh()
         Dim T = Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -112,7 +112,7 @@ Public Class RulesTests
              End Sub)
     End Sub
 
-    ' Jobs 29/30/74: a folder's cache is built, written to cache2.xml and read back with its flags; keys and names are lower-cased but still open the files on a mixed-case folder; an unchanged folder is not rewritten.
+    ' A folder's cache is built, written to cache2.xml and read back with its flags; keys and names are lower-cased but still open the files on a mixed-case folder; an unchanged folder is not rewritten.
     <Fact>
     Public Sub CacheRoundTripOnMixedCaseFolder()
         Dim Name = "MixCase" & Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -157,7 +157,7 @@ Public Class RulesTests
         End Try
     End Sub
 
-    ' Jobs 9/12/29 (issue 6): a message added through the mailer counts as unread in its folder, read through the tree's lower-cased node name; removing brings the count back to none.
+    ' A message added through the mailer counts as unread in its folder, read through the tree's lower-cased node name; removing brings the count back to none.
     <Fact>
     Public Sub UnreadCounterFollowsAddedAndRemovedMessages()
         Dim Name = "Count" & Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -185,7 +185,7 @@ Public Class RulesTests
         End Try
     End Sub
 
-    ' Jobs 9/12/32: an unread message's file name is upper-cased, freed of an index, still saved into the existing folder and read back; the next name differs.
+    ' An unread message's file name is upper-cased, freed of an index, still saved into the existing folder and read back; the next name differs.
     <Fact>
     Public Sub UnusedFilenameIsUpperCaseForUnreadAndStillUsable()
         Dim Folder = Path.Combine(Path.GetTempPath, "unused-" & Guid.NewGuid.ToString("N"))
@@ -211,7 +211,7 @@ Public Class RulesTests
         End Try
     End Sub
 
-    ' Jobs 33/55/68: attachments written to disk (a filter's "save attachments" action) are byte-exact for base64 and quoted-printable parts.
+    ' Attachments written to disk (a filter's "save attachments" action) are byte-exact for base64 and quoted-printable parts.
     <Fact>
     Public Sub AttachmentsAreSavedByteExact()
         Dim Bytes = Enumerable.Range(0, 256).Select(Function(i) CByte(255 - i)).ToArray()

@@ -1,4 +1,4 @@
-' The scanner window (frmMain) on the local servers: check, delete spam, erase all, send/receive, send, stop, headers, read/source/download on the server, junk marking, reinforce, bounce, block, ignore, Bayes analysis (jobs 9-23).
+' The scanner window (frmMain) on the local servers: check, delete spam, erase all, send/receive, send, stop, headers, read/source/download on the server, junk marking, reinforce, bounce, block, ignore, Bayes analysis.
 Imports System.Reflection
 Imports System.Windows.Forms
 
@@ -172,7 +172,7 @@ Public Class ScannerTests
         Return Found(0)
     End Function
 
-    ' Job 9: Scan lists every header with its verdict and colour; the account row counts them; nothing is deleted.
+    ' Scan lists every header with its verdict and colour; the account row counts them; nothing is deleted.
     <Fact>
     Public Sub ScanListsEachHeaderWithItsVerdict()
         Dim T = ScanMarker()
@@ -199,7 +199,7 @@ Public Class ScannerTests
         End Using
     End Sub
 
-    ' Job 10: Scan Delete removes on the server only what the block list and the rules mark; the good message stays and is listed;
+    ' Scan Delete removes on the server only what the block list and the rules mark; the good message stays and is listed;
     ' the spam count grows by the messages deleted.
     <Fact>
     Public Sub ScanDeleteRemovesOnlyMarkedMessages()
@@ -220,7 +220,7 @@ Public Class ScannerTests
         End Using
     End Sub
 
-    ' Job 11: "Clear: <account>" answered Yes erases all mail, good and bad, from that account.
+    ' "Clear: <account>" answered Yes erases all mail, good and bad, from that account.
     <Fact>
     Public Sub ClearAccountErasesAllMail()
         Dim T = ScanMarker()
@@ -235,7 +235,7 @@ Public Class ScannerTests
         Assert.Empty(ScanOnServer())
     End Sub
 
-    ' Job 12: Send/Receive files the messages as .eml in the Inbox and keeps them on the server unless
+    ' Send/Receive files the messages as .eml in the Inbox and keeps them on the server unless
     ' the server says "delete on retrieve"; an inbox rule files a message in its folder.
     <Fact>
     Public Sub SendReceiveFilesMailInTheInbox()
@@ -276,7 +276,7 @@ Public Class ScannerTests
         End Try
     End Sub
 
-    ' Job 13 (and issue 9): "Send all outbound mail" sends the Outbox by SMTP and moves the message to
+    ' "Send all outbound mail" sends the Outbox by SMTP and moves the message to
     ' Sent Items; the status bar counts it; the mailer's Outbox cache loses it and its Sent Items list gains it.
     <Fact>
     Public Sub SendOutboundMovesMailToSentItems()
@@ -327,7 +327,7 @@ Public Class ScannerTests
              End Sub)
     End Sub
 
-    ' Job 14: a second click on Scan while a check hangs stops it: "Communications cancelled".
+    ' A second click on Scan while a check hangs stops it: "Communications cancelled".
     <Fact>
     Public Sub ScanClickedAgainStopsTheCheck()
         Dim Silent As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
@@ -347,7 +347,7 @@ Public Class ScannerTests
         End Try
     End Sub
 
-    ' Job 15: clicking a row shows its headers; a column click sorts; "Show Unsorted List" lists the messages in arrival order again.
+    ' Clicking a row shows its headers; a column click sorts; "Show Unsorted List" lists the messages in arrival order again.
     <Fact>
     Public Sub RowClickShowsHeadersAndColumnsSort()
         Dim T = ScanMarker()
@@ -369,7 +369,7 @@ Public Class ScannerTests
              End Sub)
     End Sub
 
-    ' Job 16: after a Send/Receive has filed the first message, a double-click or "Read Message" on the second (listed,
+    ' After a Send/Receive has filed the first message, a double-click or "Read Message" on the second (listed,
     ' its sender blocked) opens its server copy in a reader; "View Source" hands Notepad a temporary copy, then erases it.
     <Fact>
     Public Sub ReadAndViewSourceOnTheServer()
@@ -418,7 +418,7 @@ Public Class ScannerTests
         End Try
     End Sub
 
-    ' Job 17: "Download copy to inbox" writes the selected server messages into the Inbox and leaves them on the server.
+    ' "Download copy to inbox" writes the selected server messages into the Inbox and leaves them on the server.
     <Fact>
     Public Sub DownloadCopyLeavesMailOnServer()
         Dim T = ScanMarker()
@@ -438,7 +438,7 @@ Public Class ScannerTests
         Return CSng(Val(Filter.Substring(7)))
     End Function
 
-    ' Jobs 18/23: "Mark as Junk" (confirmed) on two rows trains the Bayes filter and the row's score rises, and the first
+    ' "Mark as Junk" (confirmed) on two rows trains the Bayes filter and the row's score rises, and the first
     ' training with no junk table yet writes one; "Show Bayes analysis" then lists the message's words with their scores;
     ' "Mark as Not Junk" lowers the score again and the row passes.
     <Fact>
@@ -486,7 +486,7 @@ Public Class ScannerTests
         Assert.True(s1 > s0 AndAlso s2 < s1, s0 & " " & s1 & " " & s2)
     End Sub
 
-    ' Job 19: "Reinforce from visible messages" (Yes, confirmed) trains red/orange rows as junk and the others as good.
+    ' "Reinforce from visible messages" (Yes, confirmed) trains red/orange rows as junk and the others as good.
     <Fact>
     Public Sub ReinforceTrainsFromRowColours()
         Dim T = ScanMarker()
@@ -512,7 +512,7 @@ Public Class ScannerTests
         End Using
     End Sub
 
-    ' Job 20: "Bounce selected" spools a mailer-daemon notice to the sender, quoting the headers without Delivered-To.
+    ' "Bounce selected" spools a mailer-daemon notice to the sender, quoting the headers without Delivered-To.
     <Fact>
     Public Sub BounceSpoolsAFailureNotice()
         Dim T = ScanMarker()
@@ -537,7 +537,7 @@ Public Class ScannerTests
         End Try
     End Sub
 
-    ' Job 21: Block/Unblock sender, sender domain, recipient and recipient domain from the context menu re-colour the row.
+    ' Block/Unblock sender, sender domain, recipient and recipient domain from the context menu re-colour the row.
     <Fact>
     Public Sub BlockAndUnblockFromTheContextMenu()
         Dim T = ScanMarker()
@@ -564,7 +564,7 @@ Public Class ScannerTests
         Next
     End Sub
 
-    ' Job 22: "Ignore Recipient" greys the row out; "Don't ignore recipient" lets it pass again.
+    ' "Ignore Recipient" greys the row out; "Don't ignore recipient" lets it pass again.
     <Fact>
     Public Sub IgnoreAndUnignoreRecipient()
         Dim T = ScanMarker()

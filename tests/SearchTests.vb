@@ -1,4 +1,4 @@
-' Tests of searching stored messages (frmSearch, job 74): criteria, sub-folders, results, open and delete from results.
+' Tests of searching stored messages (frmSearch): criteria, sub-folders, results, open and delete from results.
 Imports System.Windows.Forms
 
 <Collection("Program")>
@@ -17,9 +17,9 @@ Public Class SearchTests
         Return s.listResults.Items.Cast(Of ListViewItem).Select(Function(i) i.Text.Split(" "c).Last()).OrderBy(Function(x) x).ToArray()
     End Function
 
-    ' Job 74: From, body keywords (all must match), size and the sub-folder switch select the
+    ' From, body keywords (all must match), size and the sub-folder switch select the
     ' results; a second search (read from the folder caches) gives the same answers; the folder
-    ' chosen in the box is the one searched (issue 16).
+    ' chosen in the box is the one searched.
     <Fact>
     Public Sub SearchByCriteriaAndSubfolders()
         Dim Id = "S" & Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -55,7 +55,7 @@ Public Class SearchTests
              End Sub)
     End Sub
 
-    ' Job 74: double-clicking a result opens it in a reader; View Source hands it to Notepad (the folder's name has a
+    ' Double-clicking a result opens it in a reader; View Source hands it to Notepad (the folder's name has a
     ' space); Delete (answered Yes) moves the file to Deleted and takes it off the results.
     <Fact>
     Public Sub OpenAndDeleteFromResults()

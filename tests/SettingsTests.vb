@@ -1,4 +1,4 @@
-' Settings window (jobs 64-67): accounts, POP3/SMTP servers, options saved by OK, the default signature.
+' Settings window: accounts, POP3/SMTP servers, options saved by OK, the default signature.
 Imports System.Reflection
 Imports System.Windows.Forms
 Imports SJVars.clsShared
@@ -129,7 +129,7 @@ Public Class SettingsTests
         Return List.Items.Cast(Of ListViewItem).FirstOrDefault(Function(li) li.Text = Title)
     End Function
 
-    ' Job 64 (and issue 9: "<-- Click to add new account" adds one): add, save, move to top and
+    ' Accounts ("<-- Click to add new account" adds one): add, save, move to top and
     ' bottom, delete, through the settings window opened from the scanner.
     <Fact>
     Public Sub AccountsAreAddedSavedMovedAndDeleted()
@@ -164,8 +164,8 @@ Public Class SettingsTests
         OnUi(Sub() Assert.DoesNotContain(Title, cAccounts.Cast(Of clsAccount).Select(Function(a) a.Title)))
     End Sub
 
-    ' Job 65: servers added through frmEditServer are listed and stored; a cancelled edit adds
-    ' nothing; the window is usable again after the editor (issue 16); deleting a server gives the
+    ' Servers added through frmEditServer are listed and stored; a cancelled edit adds
+    ' nothing; the window is usable again after the editor; deleting a server gives the
     ' accounts on it the ID -1.
     <Fact>
     Public Sub ServersAreAddedAndDeletedAndTheirAccountsLetGo()
@@ -219,7 +219,7 @@ Public Class SettingsTests
         OnUi(Sub() Assert.False(SMTPServers.Any(Function(s) s.Title = Smtp)))
     End Sub
 
-    ' Job 66: OK stores the options in yMail.ini and the signature box in sig.txt; the form reads
+    ' OK stores the options in yMail.ini and the signature box in sig.txt; the form reads
     ' them back on the next opening.
     <Fact>
     Public Sub OkSavesTheOptions()
@@ -253,7 +253,7 @@ Public Class SettingsTests
         Assert.Equal(Bounce, Shown)
     End Sub
 
-    ' Job 66, OK's checks: bad ages, a zero timeout and a negative size keep the window open and
+    ' OK's checks: bad ages, a zero timeout and a negative size keep the window open and
     ' save nothing; a missing filter folder is reset to the settings folder; the two start-up
     ' options exclude each other.
     <Fact>
@@ -300,8 +300,8 @@ Public Class SettingsTests
              End Sub)
     End Sub
 
-    ' Job 67: "Edit Default Signature" opens the signature editor on S\sig.txt; its Save writes the
-    ' file and the settings window shows the new text, and is usable again (issue 16).
+    ' "Edit Default Signature" opens the signature editor on S\sig.txt; its Save writes the
+    ' file and the settings window shows the new text, and is usable again.
     <Fact>
     Public Sub EditDefaultSignatureWritesSigTxt()
         Dim Sig = CfgUnique(), Shown = "", Edited = ""

@@ -1,7 +1,7 @@
 
 <Collection("Program")>
 Public Class StartTests
-    ' Job 1: the first start creates the folders and, through the wizard, the servers and the account;
+    ' The first start creates the folders and, through the wizard, the servers and the account;
     ' the licence check refuses, so the title says so.
     <Fact>
     Public Sub FirstStartMakesFoldersAndTheWizardsAccount()
