@@ -219,11 +219,6 @@ ProcError:
                 ' Zipped entries are only checked for a missing archive here. CacheZippedFiles checks
                 ' them against the archive's date and size instead.
                 For Each cMessage In MailCol
-                    If cMessage.Zipped Then
-                        If Not ZipFiles.Contains(cFile.FileOnly(cMessage.ZipContainer)) Then
-                            ObsoleteEmlFiles.Add("*" & cFile.FileOnly(cMessage.Filename))
-                        End If
-                    End If
                     If Not cMessage.Zipped Then
                         EmlFilename = cFile.FileOnly(cMessage.Filename)
                         FileNum += 1
@@ -256,6 +251,8 @@ ProcError:
                             cDelay.RegularDoEvents()
                         End If
 
+                    ElseIf Not ZipFiles.Contains(cFile.FileOnly(cMessage.ZipContainer)) Then
+                        ObsoleteEmlFiles.Add("*" & cFile.FileOnly(cMessage.Filename))
                     End If
                 Next
 

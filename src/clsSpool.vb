@@ -863,12 +863,7 @@ ErrHandler:
 
 		Public WriteOnly Property ToDisplayNames() As String()
 			Set(ByVal Value As String())
-				cToDisplayName.ArrayToCollection(Value)
-				If cToDisplayName.Count = 0 Then Exit Property
-				cToDisplayName.Clear()
-				For Each sName As String In Value
-					cToDisplayName.Add(sName)
-				Next sName
+				cToDisplayName.ArrayToPairedCollection(Value)
 			End Set
 		End Property
 
@@ -904,12 +899,7 @@ ErrHandler:
 
 		Public WriteOnly Property CcDisplayNames() As String()
 			Set(ByVal Value As String())
-				cCcDisplayName.ArrayToCollection(Value)
-				If cCcDisplayName.Count = 0 Then Exit Property
-				cCcDisplayName.Clear()
-				For Each sName As String In Value
-					cCcDisplayName.Add(sName)
-				Next sName
+				cCcDisplayName.ArrayToPairedCollection(Value)
 			End Set
 		End Property
 
@@ -959,6 +949,18 @@ ErrHandler:
 					cData.Add(sArr(iMark))
 				End If
 			Next iMark
+		End Sub
+
+		''' <summary>
+		''' For names that pair with addresses by position: blank entries keep their place, so a
+		''' later name stays with its own address. A list of blanks only gives no entries.
+		''' </summary>
+		Public Sub ArrayToPairedCollection(ByRef sArr As String())
+			cData.Clear()
+			If Trim(Join(sArr, "")) = "" Then Exit Sub
+			For Each sName As String In sArr
+				cData.Add(sName)
+			Next sName
 		End Sub
 
 		''' <summary>

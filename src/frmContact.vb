@@ -112,8 +112,10 @@ L0:
 
         ' Removing by the key the dialog was opened with means a changed key leaves no stale
         ' entry. An empty OriginalKey skips removal, so UpdateContact gets the entry as new.
-        If OriginalKey <> "" Then Original = Contacts.Item(OriginalKey)
-        If OriginalKey <> "" Then Contacts.RemoveByKey(OriginalKey)
+        If OriginalKey <> "" Then
+            Original = Contacts.Item(OriginalKey)
+            Contacts.RemoveByKey(OriginalKey)
+        End If
 
         Address.strEmail = txtEmail.Text
         Address.strName = txtName.Text

@@ -144,6 +144,7 @@ ErrorTrap:
             ' The height allows four lines of the font size plus a margin. For example, size 9
             ' gives (9 + 1) * 4 + 4 = 44 pixels.
             picMailHeader.Height = ((fontsize + 1) * 4) + 4
+            If cMessage.Subject = "" And cMessage.From = "" Then Exit Sub
 
             Dim b As New Bitmap(picMailHeader.Width, picMailHeader.Height)
             Dim g As Graphics = Graphics.FromImage(b)
@@ -157,16 +158,6 @@ ErrorTrap:
             Dim TextSize As SizeF
 
             g.Clear(picMailHeader.BackColor)
-            If cMessage.Subject = "" And cMessage.From = "" Then
-                g.Dispose()
-                b.Dispose()
-                f1.Dispose()
-                f2.Dispose()
-                fBold.Dispose()
-                fItalic.Dispose()
-                br.Dispose()
-                Exit Sub
-            End If
 
             sngStartY = 2
             sngStartX = 2
