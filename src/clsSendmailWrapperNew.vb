@@ -20,10 +20,11 @@ Friend Class clsSendmailWrapperNew
     Dim TotalSent As Integer
 
     ''' <summary>
-    ''' Clears the flag that UploadSpooledMail checks, so a new run can start after this.
+    ''' Asks the running upload to stop before its next account. The flag that UploadSpooledMail
+    ''' checks is cleared when the worker ends, so a new run can start after that.
     ''' </summary>
     Public Sub CancelSend()
-        SendingMail = False
+        If BGW IsNot Nothing AndAlso BGW.IsBusy Then BGW.CancelAsync()
     End Sub
 
     Public Function SpoolMessage(ByVal cMessage As clsMessage) As Boolean
@@ -133,10 +134,9 @@ Friend Class clsSendmailWrapperNew
         Catch ex As Exception
             clsShared.cLog.AddAction(ex, System.Reflection.MethodBase.GetCurrentMethod)
         Finally
-            ' Runs even if a handler throws, so a failed send always clears the busy flag and a
-            ' new run can start.
+            ' Runs even if a handler throws. The busy flag stays set until the worker ends, as
+            ' it may go on with the remaining accounts.
             Connected = False
-            SendingMail = False
         End Try
     End Sub
 
@@ -194,8 +194,7 @@ Friend Class clsSendmailWrapperNew
 
     Public Sub UploadSpooledMail()
         Try
-            ' Prevents overlapping runs. The flag is cleared in RunWorkerCompleted or when a send
-            ' fails.
+            ' Prevents overlapping runs. The flag is cleared in RunWorkerCompleted.
             If SendingMail Then
                 clsShared.cLog.AddAction("Already sending mail", System.Reflection.MethodBase.GetCurrentMethod)
                 RaiseEvent Progress("Already sending mail.")
@@ -246,6 +245,7 @@ Friend Class clsSendmailWrapperNew
 
         ' Each account has its own Try, so one failing account does not stop the rest.
         For Each cAccount In cAccounts
+            If BGW.CancellationPending Then Exit For
             Try
                 If MailForAccount(cAccount.ID) Then
                     poSendMail.SendSpooled(OUTBOXFOLDER, cAccount)

@@ -39,6 +39,7 @@ Public Class MailServerTests
     End Sub
 
     ' A refused SMTP connection shows message boxes, and the message stays in the Outbox.
+    ' The failed run stays busy until its worker ends.
     <Fact>
     Public Sub RefusedSmtpConnectionKeepsTheOutbox()
         Dim T = ScanMarker()
@@ -56,6 +57,26 @@ Public Class MailServerTests
             Assert.Contains(Messages.Skip(Seen), Function(s) s.ToLowerInvariant().Contains("refused"))
             Assert.True(File.Exists(Spooled))
             Assert.DoesNotContain(ProgramFixture.SentToServer(), Function(s) s.Contains("stuck " & T))
+
+            ' A new upload while that worker runs starts no second one, also once cancelled.
+            Dim Said As New Concurrent.ConcurrentQueue(Of String), Failed As New Threading.ManualResetEventSlim, Done = 0
+            Dim w As New clsSendmailWrapperNew
+            AddHandler w.Progress, Sub(s) Said.Enqueue(s)
+            AddHandler w.Failed, Sub(s) Failed.Set()
+            AddHandler w.SendingFinished, Sub(n) Threading.Interlocked.Increment(Done)
+            OnUi(Sub()
+                     ' The UI thread waits here, so the worker cannot be reported finished yet.
+                     w.UploadSpooledMail()
+                     Failed.Wait(10000)
+                     Threading.Thread.Sleep(500)
+                     w.UploadSpooledMail()
+                     w.CancelSend()
+                     w.UploadSpooledMail()
+                 End Sub)
+            WaitFor(Function() Done > 0)
+            Pump(1000)
+            Assert.Equal(2, Said.Where(Function(s) s = "Already sending mail.").Count)
+            Assert.Equal(1, Done)
         Finally
             ScanSetServer(False, Old.Item1, Old.Item2)
             File.Delete(Spooled)
