@@ -330,9 +330,11 @@ ErrHandler:
 
         'May help with flux in the filters... hopefully...
 
-        If (GoodHash.WordScore(SJMail.modMailSubs.ExtractEmail(cMessage.Sender))) <> KEY_NOT_FOUND Then
+        ' The good table holds the trained counts, keyed as HashMessage stores them.
+        If Not GoodHashLoaded Then : LoadGoodHash(GoodFileName) : End If
+        If (GoodHash.WordScore("SNDR*" & SJMail.modMailSubs.ExtractEmail(cMessage.Sender))) <> KEY_NOT_FOUND Then
             Spamminess = Spamminess - 0.15
-        ElseIf (GoodHash.WordScore(SJMail.modMailSubs.ExtractEmail(cMessage.From))) <> KEY_NOT_FOUND Then
+        ElseIf (GoodHash.WordScore("FRM*" & SJMail.modMailSubs.ExtractEmail(cMessage.From))) <> KEY_NOT_FOUND Then
             Spamminess = Spamminess - 0.15
         End If
 

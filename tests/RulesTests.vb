@@ -60,7 +60,7 @@ Public Class RulesTests
              End Sub)
     End Sub
 
-    ' Marking mail as junk (clsMarkJunk, confirmed) trains the Bayes tables; like mail then scores high, unknown mail low, a known contact gets leeway.
+    ' Marking mail as junk (clsMarkJunk, confirmed) trains the Bayes tables; like mail then scores high, unknown mail low, a known contact and a sender marked not junk get leeway.
     <Fact>
     Public Sub JunkTrainingMakesLikeMailScoreHigh()
         Dim T = Guid.NewGuid.ToString("N").Substring(0, 8)
@@ -68,7 +68,7 @@ Public Class RulesTests
                                                    "To: victim" & T & "@spm" & T & ".zz" & T & vbCrLf &
                                                    "Subject: qa" & T & " qb" & T & " qc" & T & vbCrLf &
                                                    "Message-ID: <" & n & "x" & T & "@spm" & T & ">" & vbCrLf & vbCrLf & "buy now" & vbCrLf)
-        Dim Score, WithContact, Unknown As Single
+        Dim Score, WithContact, Unknown, FromGood, FromOther As Single
         Answer(Of frmConfirmMarkAs)(Sub(f) f.cmdYes.PerformClick())
         OnUi(Sub()
                  ' Scores are saved and read back the same under a comma decimal separator.
@@ -90,6 +90,15 @@ Public Class RulesTests
                          Contacts.RemoveByKey(Friend1.strName & Friend1.strEmail)
                      End Try
                      Unknown = fBayes.Spamminess(Parse(ProgramFixture.Mail("Dana Friend <dana@fr" & T & ".yy" & T & ">", "lunch" & T & " plans" & T, "see you")), False)
+                     ' A sender marked as not junk gets the known-sender reduction, also from a filter
+                     ' that has trained nothing since start-up.
+                     Dim Gail = Function(Addr As String, Subject As String) Parse(ProgramFixture.Mail("Gail Good <" & Addr & ">", Subject, "buy now"))
+                     Col = New Collection : Col.Add(Gail("gail@gd" & T & ".yy", "tea" & T))
+                     Marker.MarkAsNotJunk(Col)
+                     Dim Started As New frmBayesFilter
+                     FromGood = Started.Spamminess(Gail("gail@gd" & T & ".yy", "qa" & T & " qb" & T & " qc" & T), False)
+                     FromOther = Started.Spamminess(Gail("gail@ot" & T & ".yy", "qa" & T & " qb" & T & " qc" & T), False)
+                     Started.Dispose()
                  Finally
                      Threading.Thread.CurrentThread.CurrentCulture = Culture
                  End Try
@@ -97,6 +106,7 @@ Public Class RulesTests
         Assert.True(Score >= 0.9, "trained-like mail scored " & Score)
         Assert.True(WithContact <= Score - 0.4, "known contact scored " & WithContact)
         Assert.True(Unknown < SaveToSpamFolderScore, "unknown mail scored " & Unknown)
+        Assert.True(FromGood <= FromOther - 0.1, "known sender scored " & FromGood & ", other " & FromOther)
     End Sub
 
     ' Macros: a macro added to the file is found (case aside) after Reload; an unknown word gives "".
