@@ -647,6 +647,7 @@ PROC_ERR:
     Private Sub cmdTop_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdTop.Click
         If Not LoseChangesOK() Then Exit Sub
 
+        If Me.ListView1.FocusedItem Is Nothing Then Exit Sub
         MoveFilterFromTo(Me.ListView1.FocusedItem.Index + 1, 1)
 
     End Sub
@@ -856,9 +857,9 @@ PROC_ERR:
         FileOpen(Filenum, Filename, OpenMode.Input, OpenAccess.[Default], OpenShare.[Default], -1)
         Do While Not EOF(Filenum)
             Buffer = LineInput(Filenum)
-            ' Each line is "Key, value" split on ", ", so a value containing ", " is cut at the
-            ' first one. For example, "FilterString, a, b" loads as "a".
-            CheckVar = Split(Buffer, ", ")
+            ' Each line is "Key, value" split at the first ", ", so a value may hold ", " too. For
+            ' example, "FilterString, a, b" loads as "a, b".
+            CheckVar = Split(Buffer, ", ", 2)
             If LCase(CheckVar(0)) = "filtername" Then
                 If HadContent Then
                     If Not ClearFirst Then
@@ -1309,8 +1310,8 @@ PROC_ERR:
 
         RefreshFilterList()
 
-        If Pos < Me.ListView1.Items.Count Then
-            Me.ListView1.FocusedItem = Me.ListView1.Items(Pos)
+        If ToPos <= Me.ListView1.Items.Count Then
+            Me.ListView1.FocusedItem = Me.ListView1.Items(ToPos - 1)
         Else
             Me.ListView1.FocusedItem = Me.ListView1.Items(Me.ListView1.Items.Count - 1) 'Select last item
         End If

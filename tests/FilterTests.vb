@@ -39,10 +39,10 @@ Public Class FilterTests
     End Property
 
     ' A rule made in the download-rules editor (scanner Filters drop-down) is
-    ' written to Rules.txt, and a filter set loaded from that file applies it.
+    ' written to Rules.txt, and a filter set loaded from that file applies it (a ", " in its name stays).
     <Fact>
     Public Sub ServerRuleIsSavedAndLoadedBackIntoTheFilters()
-        Dim Name = CfgUnique(), Marker = CfgUnique(), Saved As New List(Of String)
+        Dim Name = CfgUnique() & ", Inc", Marker = CfgUnique(), Saved As New List(Of String)
         Dim Hit As SJMail.clsMessage = Nothing, Miss As SJMail.clsMessage = Nothing
         CfgModal(Of frmFilters)(Sub() CfgScanner.tsmEditServerRules.PerformClick(),
             Sub(f)
@@ -83,8 +83,8 @@ Public Class FilterTests
         Assert.Equal("Drop " & T & "|Drop " & T, Shown)
     End Sub
 
-    ' Reorder (Top/Bottom) is saved at once; Duplicate saves a copy; Find/Next walk the
-    ' matching names; a changed rule field counts as an unsaved change.
+    ' Reorder (Top/Bottom) is saved at once and keeps the moved filter focused; Duplicate saves a
+    ' copy; Find/Next walk the matching names; a changed rule field counts as an unsaved change.
     <Fact>
     Public Sub RulesAreReorderedDuplicatedFoundAndChangesNoticed()
         Dim Marker = CfgUnique(), A = Marker & "a", B = Marker & "b", C = Marker & "c"
@@ -94,9 +94,12 @@ Public Class FilterTests
                  f.DisplayFilters(False)
                  f.Show()
                  Try
+                     ' Top with no filter focused yet does nothing.
+                     CfgClick(f.cmdTop)
                      For Each n In {A, B, C} : NewFilter(f, n, n, 0) : Next
                      Focus(f, C) : CfgClick(f.cmdTop)
                      Assert.Equal(C, Names(RulesFile).First)
+                     Assert.Equal(C, f.ListView1.FocusedItem.Text)
                      Focus(f, C) : CfgClick(f.cmdBottom)
                      Assert.Equal(C, Names(RulesFile).Last)
                      f.txtSearchString.Text = Marker
