@@ -146,8 +146,7 @@ Friend Class frmResponseTemplate
             TxtContents = TxtContents & txtContent.Text
             If clsShared.cFile.WriteTextFile(txtFilename.Text, TxtContents, False) Then
                 FillTemplates()
-                ' DisplayItem needs a node whose Name equals the typed path exactly, or
-                ' Find(...)(0) throws.
+                ' DisplayItem selects the node whose Name is the typed path, when the tree has one.
                 DisplayItem(TxtFile)
             End If
         End If
@@ -221,8 +220,11 @@ Friend Class frmResponseTemplate
         txtAttach.Text = AttchPart
         txtFilename.Text = ThisKey
         txtContent.Text = ContentPart
-        TreeView1.SelectedNode = TreeView1.Nodes.Find(ThisKey, True)(0)
-        TreeView1.SelectedNode.Expand()
+        Dim Found() As System.Windows.Forms.TreeNode = TreeView1.Nodes.Find(ThisKey, True)
+        If Found.Length > 0 Then
+            TreeView1.SelectedNode = Found(0)
+            TreeView1.SelectedNode.Expand()
+        End If
     End Sub
 
     Private Sub frmResponseTemplate_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing

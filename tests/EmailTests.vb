@@ -329,7 +329,8 @@ Public Class EmailTests
     End Sub
 
     ' Templates guesses the template whose name shares most subject words; OK inserts its
-    ' body, sets its subject and attaches its file; Save writes subject:/attachment: lines.
+    ' body, sets its subject and attaches its file; Save writes subject:/attachment: lines,
+    ' also outside the template folder.
     <Fact>
     Public Sub ResponseTemplatesGuessInsertAndSave()
         Dim Id = "z" & Guid.NewGuid.ToString("N").Substring(0, 6)
@@ -338,11 +339,16 @@ Public Class EmailTests
         File.WriteAllText(Path.Combine(AUTOREPLYFOLDER, Id & " late order.txt"), "subject:About your order" & vbCrLf & "attachment:" & Id & "-terms.txt" & vbCrLf & "Sorry it is late.")
         File.WriteAllText(Path.Combine(AUTOREPLYFOLDER, Id & "-terms.txt"), "terms")
         Dim Guessed As String = "", Saved = Path.Combine(AUTOREPLYFOLDER, Id & " saved.txt")
+        Dim Outside = Path.Combine(Path.GetTempPath, Id & " outside.txt"), SaveFault = ""
         Answer(Of frmResponseTemplate)(Sub(t)
                                            If Guessed = "" Then
                                                Guessed = t.txtFilename.Text
                                                t.cmdOK.PerformClick()
                                            Else
+                                               ' A template saved outside the folder has no node in the tree.
+                                               t.TabControl1.SelectedTab = t.TabPage2
+                                               t.txtFilename.Text = Outside
+                                               Try : t.cmdSave.PerformClick() : Catch ex As Exception : SaveFault = ex.Message : End Try
                                                t.txtFilename.Text = Saved
                                                t.txtSubject.Text = "Saved subject"
                                                t.txtAttach.Text = "file.pdf"
@@ -367,6 +373,9 @@ Public Class EmailTests
                  w.Close()
              End Sub)
         Assert.Equal("subject:Saved subject" & vbCrLf & "attachment:file.pdf" & vbCrLf & "Saved body", File.ReadAllText(Saved))
+        Assert.Equal("", SaveFault)
+        Assert.True(File.Exists(Outside))
+        File.Delete(Outside)
     End Sub
 
     ' Snippets from Snippets.txt ("Folder\Title, text", ^m = new line, # skipped) fill the
